@@ -49,13 +49,12 @@ Public Class AppendPDFTests
 
     ''' <summary>Appends the listed files into output, FormPages handled by pages, message boxes by answer.</summary>
     Private Function Append(ByVal output As String, ByVal answer As DialogResult, ByVal pages As Action(Of AppendPDF.FormPages)) As Boolean
-        Dim handled As Boolean
+        Dim handled As New HashSet(Of Form)
         Dim result As Boolean
         Dialogs.Answering(Sub() result = AppendPDF.frmMain.appendfiles(output), {answer},
             Function(f)
                 If TypeOf f Is AppendPDF.FormPages Then
-                    If Not handled Then
-                        handled = True
+                    If handled.Add(f) Then
                         ' Posted, so the message boxes and InputBox its buttons open are answered too.
                         f.BeginInvoke(Sub() pages(DirectCast(f, AppendPDF.FormPages)))
                     End If
@@ -75,7 +74,7 @@ Public Class AppendPDFTests
         AppendPDF.frmMain.CheckedListBox1.SelectedIndex = 0
         AppendPDF.frmMain.ButtonDown.PerformClick()
         ' b.pdf keeps its check mark as it moves below a.pdf.
-        Assert.Equal({fileA, fileB}, AppendPDF.frmMain.CheckedListBox1.Items.Cast(Of String)())
+        Assert.Equal({fileA, fileB}, AppendPDF.frmMain.CheckedListBox1.Items.Cast(Of Object)().Select(Function(x) x.ToString()))
         Assert.Equal(1, AppendPDF.frmMain.CheckedListBox1.CheckedIndices.Cast(Of Integer)().Single())
         Dim output As String = Path.Combine(dir, "out")
         Dim ok = Append(output, DialogResult.OK,
@@ -102,6 +101,33 @@ Public Class AppendPDFTests
         Assert.StartsWith("Append: Done", Dialogs.Shown.Single())
         ' The name without ".pdf" gets it; b.pdf's pages 3, 2 and 4 follow a.pdf's.
         Assert.Equal({200, 201, 302, 301, 303}, Widths(output & ".pdf"))
+    End Sub
+
+    <Fact>
+    Public Sub SameFileTwiceGetsItsOwnCheckMarkAndPagesAndUpMovesTwoPlaces()
+        AppendPDF.frmMain.addfiles({fileB, fileA, fileB})
+        AppendPDF.frmMain.CheckedListBox1.SetItemChecked(0, True)
+        AppendPDF.frmMain.CheckedListBox1.SetItemChecked(2, True)
+        Assert.Equal({0, 2}, AppendPDF.frmMain.CheckedListBox1.CheckedIndices.Cast(Of Integer)())
+        Dim output As String = Path.Combine(dir, "out.pdf")
+        Dim forms As Integer
+        Dim ok = Append(output, DialogResult.OK,
+            Sub(f)
+                forms += 1
+                f.ListBox2.ClearSelected()
+                If forms = 1 Then
+                    f.ListBox2.SetSelected(2, True)
+                    f.Button4.PerformClick()
+                    f.Button4.PerformClick()                 ' up twice: 3 1 2 4
+                    f.ButtonSelectAll2.PerformClick()
+                Else
+                    f.ListBox2.SetSelected(3, True)
+                End If
+                f.ButtonOK.PerformClick()
+            End Sub)
+        Assert.True(ok)
+        Assert.Equal(2, forms)
+        Assert.Equal({302, 300, 301, 303, 200, 201, 303}, Widths(output))
     End Sub
 
     <Fact>

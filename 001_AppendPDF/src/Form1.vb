@@ -18,13 +18,14 @@ Public Class Form1
 
     ''' <summary>
     ''' Adds the PDF files among files after those already listed. The same file may be listed
-    ''' more than once, so pages of several files can be intermixed.
+    ''' more than once, so pages of several files can be intermixed: each row is its own FileInfo,
+    ''' shown as its path, so each copy keeps its own check mark.
     ''' </summary>
     Public Sub addfiles(ByVal files() As String)
         Dim i As Integer
         For i = 0 To files.GetUpperBound(0)
             If File.Exists(files(i)) And LCase(Path.GetExtension(files(i))) = ".pdf" Then
-                CheckedListBox1.Items.Add(files(i))
+                CheckedListBox1.Items.Add(New FileInfo(files(i)))
             End If
         Next i
     End Sub
@@ -46,7 +47,7 @@ Public Class Form1
     Private Sub ButtonUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonUp.Click
         'move file up one position, keeping its check mark
         Dim idx As Integer = CheckedListBox1.SelectedIndex
-        Dim val As String
+        Dim val As Object
         Dim checked As Boolean
         If idx > 0 Then
             val = CheckedListBox1.Items(idx)
@@ -61,7 +62,7 @@ Public Class Form1
     Private Sub ButtonDown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonDown.Click
         'move file down one position, keeping its check mark
         Dim idx As Integer = CheckedListBox1.SelectedIndex
-        Dim val As String
+        Dim val As Object
         Dim checked As Boolean
         If idx >= 0 And idx < CheckedListBox1.Items.Count - 1 Then
             val = CheckedListBox1.Items(idx)
@@ -98,8 +99,8 @@ Public Class Form1
                 frmView.Top = Me.Top
                 frmView.Left = Me.Left + Me.Width + 16
             End If
-            frmView.AxAcroPDF1.src = CheckedListBox1.SelectedItem
-            frmView.ToolStripStatusLabel1.Text = CheckedListBox1.SelectedItem
+            frmView.AxAcroPDF1.src = CheckedListBox1.SelectedItem.ToString
+            frmView.ToolStripStatusLabel1.Text = CheckedListBox1.SelectedItem.ToString
             frmView.Show()
             frmView.BringToFront()
         Catch ex As Exception
@@ -142,7 +143,7 @@ Public Class Form1
         pdfdoc = New PDFDocument()
         Try
             For i = 0 To CheckedListBox1.Items.Count - 1
-                currentfilename = CheckedListBox1.Items(i)
+                currentfilename = CheckedListBox1.Items(i).ToString
                 pdffi = O2S.Components.PDF4NET.PDFFile.PDFFile.FromFile(currentfilename)
                 sources.Add(pdffi)
                 nrpages = pdffi.PagesCount

@@ -116,6 +116,7 @@ Public Class FormPages
             ' in 1,2,3 gives 1,3,2,3 and then 1,3,2.
             ListBox2.Items.Insert(idx - 1, val)
             ListBox2.Items.RemoveAt(idx + 1)
+            ListBox2.ClearSelected()
             ListBox2.SelectedIndex = idx - 1
         End If
 
