@@ -41,7 +41,7 @@ Public Class PDF2PDFATests
             Assert.Equal("sRGB IEC61966-2.1", intent.Elements.GetString("/Info"))
             Dim icc = CType(intent.Elements.GetObject("/DestOutputProfile"), PdfSharp.Pdf.PdfDictionary).Stream.UnfilteredValue
             Dim rgb = File.ReadAllBytes(Path.Combine(Application.StartupPath, "rgb.icc"))
-            Assert.Equal(rgb, icc.Take(rgb.Length).ToArray())
+            Assert.Equal(rgb, icc)
             Dim xmp = Text.Encoding.UTF8.GetString(CType(catalog.Elements.GetObject("/Metadata"), PdfSharp.Pdf.PdfDictionary).Stream.UnfilteredValue)
             Assert.Contains("<pdfaid:part>1</pdfaid:part><pdfaid:conformance>B</pdfaid:conformance>", xmp)
         End Using

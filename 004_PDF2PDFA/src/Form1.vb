@@ -500,7 +500,7 @@ Public Class Form1
                     Return False
                 End If
                 fs = New FileStream(rgbiccfilename, FileMode.Open, FileAccess.Read)
-                ReDim iccProfileBytes(fs.Length)
+                ReDim iccProfileBytes(fs.Length - 1)
                 fs.Read(iccProfileBytes, 0, iccProfileBytes.Length)
                 fs.Close()
                 colorSpace = New O2S.Components.PDF4NET.Graphics.ColorSpaces.PDFICCColorSpace()

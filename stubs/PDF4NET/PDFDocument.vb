@@ -220,7 +220,7 @@ Public Class PDFDocument
             Try
                 File.WriteAllBytes(plain, pdf)
                 Linearize(plain, linear)
-                File.Copy(linear, fileName, True)
+                File.WriteAllBytes(fileName, File.ReadAllBytes(linear))
             Finally
                 File.Delete(plain)
                 File.Delete(linear)
