@@ -13,4 +13,16 @@ Public Class PDFConcatTests
         Assert.True(help.IsDisposed)
     End Sub
 
+    <Fact>
+    Public Sub HelpLinkOpensThroughXdgOpenAndTheWindowStays()
+        Dim help As New PDFConcat.FormHelp()
+        help.Show()
+        Dim dir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "link-" & Guid.NewGuid().ToString("N"))).FullName
+        Dim opened = Dialogs.Opened(Sub() GetType(RichTextBox).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(help.RichTextBox1, {New LinkClickedEventArgs("http://www.downloads.example")}), dir)
+        Assert.Equal({"http://www.downloads.example"}, opened)
+        Assert.False(help.IsDisposed)
+        help.Close()
+        Directory.Delete(dir, True)
+    End Sub
+
 End Class

@@ -65,8 +65,8 @@ Public Class FormHelp
 	End Sub
 
 	Private Sub RichTextBox1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkClickedEventArgs) Handles RichTextBox1.LinkClicked
-		' Opens the clicked link with its default shell handler.
-		System.Diagnostics.Process.Start(e.LinkText)
+		' Opens the clicked link with its default handler through xdg-open.
+		System.Diagnostics.Process.Start("xdg-open", """" & e.LinkText & """")
 	End Sub
 
 End Class

@@ -62,8 +62,8 @@ Public Class FormHelp
 
     Private Sub RichTextBox1_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkClickedEventArgs) Handles RichTextBox1.LinkClicked
 
-        ' The link text goes to the shell, which opens it in the default handler.
-        Process.Start(e.LinkText)
+        ' The link text goes to xdg-open, which opens it in the default handler.
+        Process.Start("xdg-open", """" & e.LinkText & """")
     End Sub
 
 End Class

@@ -51,6 +51,10 @@ Public Class Form1
             Try
                 Dim myprocess As New Process
                 myprocess.StartInfo.FileName = "http://www.daldanor.example"
+                If Environment.OSVersion.Platform = PlatformID.Unix Then
+                    myprocess.StartInfo.Arguments = myprocess.StartInfo.FileName
+                    myprocess.StartInfo.FileName = "xdg-open"
+                End If
                 myprocess.Start()
                 ' Only releases this Process object's handle. The browser opened through the shell
                 ' keeps running.

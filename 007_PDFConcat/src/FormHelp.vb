@@ -78,8 +78,8 @@ Public Class FormHelp
     End Sub
 
     Private Sub RichTextBox1_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkClickedEventArgs) Handles RichTextBox1.LinkClicked
-        ' The link text is passed to the shell, which opens it with the default program for that
+        ' The link text is passed to xdg-open, which opens it with the default program for that
         ' kind of address.
-        System.Diagnostics.Process.Start(e.LinkText)
+        System.Diagnostics.Process.Start("xdg-open", """" & e.LinkText & """")
     End Sub
 End Class
