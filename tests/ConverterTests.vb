@@ -258,6 +258,17 @@ Public Class ConverterTests
         Assert.Equal(4, PdfPages(Out("a.pdf")))
     End Sub
 
+    ''' <summary>The page of a one-page PDF, by default and with tiff=8, is written white where the page is white.</summary>
+    <Theory>
+    <InlineData("res=40")>
+    <InlineData("res=40;tiff=8")>
+    Public Sub PdfPageInTiffIsNotBlack(ByVal options As String)
+        Assert.Equal(0, Convert($"in={[In]("one.pdf")};out={Out("a.tif")};{options}"))
+        Using b As New Bitmap(Out("a.tif"))
+            Assert.True(b.GetPixel(2, 2).GetBrightness() > 0.9)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub ExistingOutputIsReplacedOnlyWithOw1()
         File.WriteAllText(Out("a.png"), "old")

@@ -102,7 +102,7 @@ static unsigned char *row_of(const imgdes *im, int y) /* y counted from the top 
 static int is_grey(const imgdes *im)
 {
     for (int i = 0; i < 256; i++)
-        if (im->palette[i].r != im->palette[i].g || im->palette[i].g != im->palette[i].b) return 0;
+        if (im->palette[i].r != i || im->palette[i].g != i || im->palette[i].b != i) return 0;
     return 1;
 }
 
