@@ -38,6 +38,7 @@ Public Class ConverterTests
         WriteTiff(Path.Combine(dir, "one.tif"), pages.Take(1).ToList())
         WriteTiff(Path.Combine(dir, "pages.tif"), pages)
         File.WriteAllText(Path.Combine(dir, "bad.png"), "not a picture")
+        File.WriteAllText(Path.Combine(dir, "bad.pdf"), "not a PDF")
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Help_LanroFen.pdf"), Path.Combine(dir, "one.pdf"))
         Tool("qpdf", $"--empty --pages {dir}/one.pdf {dir}/one.pdf {dir}/one.pdf -- {dir}/three.pdf")
         pages.ForEach(Sub(b) b.Dispose())
@@ -267,6 +268,14 @@ Public Class ConverterTests
         Using b As New Bitmap(Out("a.tif"))
             Assert.True(b.GetPixel(2, 2).GetBrightness() > 0.9)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub AppendOfANonPdfKeepsTheExistingPdf()
+        File.Copy([In]("three.pdf"), Out("a.pdf"))
+        Assert.Equal(106, Convert($"in={[In]("bad.pdf")};out={Out("a.pdf")};ow=2;err=0"))
+        Assert.Equal(3, PdfPages(Out("a.pdf")))
+        Assert.Contains("Error: Append PDF failed.", File.ReadAllText(Directory.GetFiles(Out("home/.config/LanroFenErrorLog"), "*.txt").Single()))
     End Sub
 
     <Fact>

@@ -1945,15 +1945,15 @@ Module ModuleStart
             Next
 
         Catch ex As Exception
-            pndoc.Dispose()
+            pndoc?.Dispose()
             pndoc = Nothing
             If existfile Then
-                pdfexiststream1.Dispose()
+                pdfexiststream1?.Dispose()
                 pdfexiststream1 = Nothing
             End If
-            pdfexiststream2.Dispose()
+            pdfexiststream2?.Dispose()
             pdfexiststream2 = Nothing
-            stream.Close()
+            stream?.Close()
             stream = Nothing
             ' On failure the first input is restored from the temp copy taken above.
             If System.IO.File.Exists(inputfilename1) Then
