@@ -279,6 +279,14 @@ Public Class ConverterTests
     End Sub
 
     <Fact>
+    Public Sub PdfAppendsToTiffWithOw2()
+        File.Copy([In]("pages.tif"), Out("a.tif"))
+        Assert.Equal(0, Convert($"in={[In]("three.pdf")};out={Out("a.tif")};ow=2;res=40"))
+        Assert.Equal(6, Frames(Out("a.tif")))
+        Assert.Equal(160, PixelWidth(Out("a.tif")))
+    End Sub
+
+    <Fact>
     Public Sub ExistingOutputIsReplacedOnlyWithOw1()
         File.WriteAllText(Out("a.png"), "old")
         Assert.Equal(ExitStatus(300), Convert($"in={[In]("colour.png")};out={Out("a.png")};err=0"))

@@ -1202,8 +1202,8 @@ Module ModuleStart
                 End If
                 tiffsetxyresolution(xres, yres, 2)
                 ' The first page starts the file and later pages are added to it. With numbered
-                ' output every page starts its own file. Append is not consulted here.
-                If j = 0 Or newdestfile Then
+                ' output every page starts its own file.
+                If (j = 0 And Not append) Or newdestfile Then
                     rcode = savetif(destfile, vimage, ImageComp)
                 Else
                     rcode = savetifpage(destfile, vimage, ImageComp, 0)
