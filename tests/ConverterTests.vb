@@ -287,6 +287,13 @@ Public Class ConverterTests
     End Sub
 
     <Fact>
+    Public Sub PdfSplitWithABadSerialNumberWritesNothing()
+        Assert.Equal(ExitStatus(300), Convert($"in={[In]("three.pdf")};out={Out("p[+ab].pdf")};err=0"))
+        Assert.False(File.Exists("error"))
+        Assert.Empty(Directory.GetFiles(work, "*.pdf"))
+    End Sub
+
+    <Fact>
     Public Sub ExistingOutputIsReplacedOnlyWithOw1()
         File.WriteAllText(Out("a.png"), "old")
         Assert.Equal(ExitStatus(300), Convert($"in={[In]("colour.png")};out={Out("a.png")};err=0"))

@@ -1687,7 +1687,7 @@ Module ModuleStart
     End Function
     ''' <summary>
     ''' Returns -1 when every page is written, 1 when a numbered file exists and overwrite is off,
-    ''' and 2 on any exception. Files written before a 1 or 2 stay on disk.
+    ''' and 2 on a bad serial number or any exception. Files written before a 1 or 2 stay on disk.
     ''' </summary>
     Public Function serializepdf(ByVal sourcefile As String, ByVal destfile As String, ByVal overwrite As Boolean) As Integer
         Try
@@ -1715,6 +1715,7 @@ Module ModuleStart
                 ' Page i takes the template's number plus i. For example, "p[+01].pdf" gives
                 ' p01.pdf, then p02.pdf, and so on.
                 fn = serialize(destfile, i)
+                If fn = "error" Then Return 2
                 If Not overwrite Then
                     If File.Exists(fn) Then
                         Return 1
