@@ -294,6 +294,15 @@ Public Class ConverterTests
     End Sub
 
     <Fact>
+    Public Sub GifConvertsToTiff()
+        Assert.Equal(0, Convert($"in={[In]("colour.gif")};out={Out("a.tif")}"))
+        Using b As New Bitmap(Out("a.tif"))
+            Assert.Equal(ImageFormat.Tiff, b.RawFormat)
+            Assert.Equal(New Size(160, 120), b.Size)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ExistingOutputIsReplacedOnlyWithOw1()
         File.WriteAllText(Out("a.png"), "old")
         Assert.Equal(ExitStatus(300), Convert($"in={[In]("colour.png")};out={Out("a.png")};err=0"))

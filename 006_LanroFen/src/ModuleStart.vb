@@ -555,6 +555,13 @@ Module ModuleStart
                 ' Code 0 lets GDI+ write the TIFF. Any other code goes through createvimage, which
                 ' disposes bmp, and then through processsinglepageOther.
                 If Tiffcompression = 0 Then
+                    ' libgdiplus writes no indexed bitmap as TIFF, so such a bitmap is saved from a
+                    ' 24-bit copy.
+                    If (bmp.PixelFormat And Imaging.PixelFormat.Indexed) <> 0 Then
+                        Dim copy As New Drawing.Bitmap(bmp.Width, bmp.Height, Imaging.PixelFormat.Format24bppRgb)
+                        Drawing.Graphics.FromImage(copy).DrawImage(bmp, 0, 0, bmp.Width, bmp.Height)
+                        bmp = copy
+                    End If
                     bmp.Save(destfile, System.Drawing.Imaging.ImageFormat.Tiff)
                 Else
                     createvimage()
