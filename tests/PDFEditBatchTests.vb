@@ -145,6 +145,22 @@ Public Class PDFEditBatchTests
         End Using
     End Sub
 
+    ' Mono's multi-line text box ends its lines with LF alone, Windows' with CR LF.
+    <Theory>
+    <InlineData(vbLf)>
+    <InlineData(vbCrLf)>
+    Public Sub AnnotationOnTwoLinesGivesTwoLinesWithTheirPlaceholders(newline As String)
+        Dim f As PDFEditBatch.Form1 = NewForm()
+        f.TextBoxAnnotationText.Text = "Upper line [f]" & newline & "Lower line [FF] p[p]"
+        Dim dest As String = Run(f, Blank("in.pdf", 1), "out")
+        Dim lines As String() = PageText(dest, 1).Split({vbLf}, StringSplitOptions.None)
+        Assert.Contains("Upper line out", lines)
+        Assert.Contains("Lower line OUT.PDF p1", lines)
+        Dim words As String = Tool("pdftotext", "-bbox """ & dest & """ -")
+        Dim top = Function(word As String) Val(Text.RegularExpressions.Regex.Match(words, "yMin=""([\d.]+)""[^>]*>" & word & "<").Groups(1).Value)
+        Assert.True(top("Lower") > top("Upper") + 5, words)
+    End Sub
+
     <Fact>
     Public Sub PlaceholdersGiveFileNamesDatesPagesAndSerialNumbers()
         Dim f As PDFEditBatch.Form1 = NewForm()

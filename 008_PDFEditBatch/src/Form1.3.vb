@@ -507,10 +507,7 @@ Partial Public Class Form1
             Dim sourcetext As String
 
             sourcetext = Me.TextBoxAnnotationText.Text
-            ' The text is split on CR only, so each following piece keeps the LF of its CRLF, and
-            ' that LF is removed below. For example, "a" CR LF "b" gives "a" and LF "b", which
-            ' becomes "b".
-            annotation_text = sourcetext.Split(Chr(13))
+            annotation_text = sourcetext.Replace(vbCrLf, vbLf).Split(Chr(10))
             '-------------------------------------
             ' size of annotation
             '-------------------------------------
@@ -518,9 +515,6 @@ Partial Public Class Form1
             annotation_nrlines = annotation_text.GetUpperBound(0)
             annotation_textheight = 0
             For p = 0 To annotation_text.GetUpperBound(0)
-                If annotation_text(p).StartsWith(Chr(10)) Then
-                    annotation_text(p) = annotation_text(p).Substring(1)
-                End If
                 size = g.MeasureString(annotation_text(p), myfont)
                 ' The block's line height is the tallest single line times 0.925.
                 annotation_textheight = Math.Max(annotation_textheight, size.Height * 0.925)
