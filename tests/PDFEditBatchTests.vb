@@ -395,6 +395,9 @@ Public Class PDFEditBatchTests
         End If
         Dim f As New PDFEditBatch.Form1()
         f.Show()
+        ' The ready-made lists, whole.
+        Assert.Equal({"[None]", "Confidential", "Draft", "Paid", "FYI"}, f.ComboBoxStamps.Items.Cast(Of String)())
+        Assert.Equal({"[None]", "Copyright", "Draft", "Confidential"}, f.ComboBoxWatermarks.Items.Cast(Of String)())
         If stage = "save" Then
             f.CheckBoxStampCentered.Checked = False
             f.TextBoxStampLeft.Text = "2"

@@ -97,7 +97,7 @@ Partial Public Class Form1
         stringarray = stringdef.Split(";")
         ComboBoxWatermarks.Items.Clear()
         ComboBoxWatermarks.Items.Add("[None]")
-        For i As Integer = 0 To stringarray.GetUpperBound(0) - 1
+        For i As Integer = 0 To stringarray.GetUpperBound(0)
             ComboBoxWatermarks.Items.Add(stringarray(i))
         Next
         ComboBoxWatermarks.SelectedIndex = 0
@@ -107,7 +107,7 @@ Partial Public Class Form1
 
         ComboBoxStamps.Items.Clear()
         ComboBoxStamps.Items.Add("[None]")
-        For i As Integer = 0 To stringarrays.GetUpperBound(0) - 1
+        For i As Integer = 0 To stringarrays.GetUpperBound(0)
             ComboBoxStamps.Items.Add(stringarrays(i))
         Next
         ComboBoxStamps.SelectedIndex = 0
