@@ -183,7 +183,7 @@ Public Class PDFEditBatchTests
     <Fact>
     Public Sub ImageHalfTransparentWithWhiteMadeTransparentOnLaterPages()
         Dim png As String = Path.Combine(dir, "logo.png")
-        Using b As New Bitmap(40, 20), g As Graphics = Graphics.FromImage(b)
+        Using b As New Bitmap(40, 20, PixelFormat.Format24bppRgb), g As Graphics = Graphics.FromImage(b)
             g.Clear(Color.White)
             g.FillRectangle(Brushes.Blue, 0, 0, 20, 20)
             b.Save(png)
@@ -195,12 +195,13 @@ Public Class PDFEditBatchTests
         f.ComboBoxImageTransparency.SelectedIndex = 5
         f.CheckBoxMakeWhiteTransparent.Checked = True
         f.RadioButtonImageAfterPage.Checked = True
-        Dim dest As String = Run(f, Blank("in.pdf", 3), "out")
-        Assert.Equal({2, 3}, ImagePages(dest))
-        Using page As Bitmap = Render(dest, 2)
+        Dim dest As String = Run(f, Blank("in.pdf", 3, dark:=True), "out")
+        ' Half of the blue over the grey pages after the first; the grey shows through the white part.
+        Using first As Bitmap = Render(dest, 1), page As Bitmap = Render(dest, 2)
+            Assert.True(Math.Abs(first.GetPixel(79, 79).B - 128) < 30, first.GetPixel(79, 79).ToString())
             Dim blue As Color = page.GetPixel(79, 79), white As Color = page.GetPixel(96, 79)
-            Assert.True(blue.B > 200 AndAlso blue.R > 80 AndAlso blue.R < 180, blue.ToString())
-            Assert.True(white.R > 240 AndAlso white.G > 240, white.ToString())
+            Assert.True(blue.B > 160 AndAlso blue.R > 30 AndAlso blue.R < 100, blue.ToString())
+            Assert.True(Math.Abs(white.R - 128) < 30 AndAlso Math.Abs(white.B - 128) < 30, white.ToString())
         End Using
     End Sub
 

@@ -545,7 +545,7 @@ Partial Public Class Form1
             ' stay in steps of 10, from " 0" at index 0 to " 90" at index 9.
             image_transparency = ComboBoxImageTransparency.SelectedIndex * 10
             If CheckBoxMakeWhiteTransparent.Checked = True Then
-                image_bmp.MakeTransparent(Color.White)
+                MakeWhiteTransparent(image_bmp)
             End If
         End If
         '-----------------------

@@ -31,8 +31,8 @@ Partial Public Class Form1
         gr = System.Drawing.Graphics.FromImage(bmp_stamp)
         stampWidth = CInt(sz.Width + 8)
         stampHeight = CInt(sz.Height + 4)
-        ' A white background is needed because MakeTransparent below removes exactly this colour.
-        ' Anti-aliased edge pixels blended toward white stay opaque.
+        ' A white background is needed because MakeWhiteTransparent below removes exactly this
+        ' colour. Anti-aliased edge pixels blended toward white stay opaque.
         gr.Clear(Color.White)
 
         temprect.Width = 8
@@ -60,7 +60,24 @@ Partial Public Class Form1
         gr.DrawString(stamptext, stampFont, New SolidBrush(Color.DarkBlue), 14, 8)
         gr.Dispose()
 
-        bmp_stamp.MakeTransparent(Color.White)
+        MakeWhiteTransparent(bmp_stamp)
+    End Sub
+
+    ''' <summary>
+    ''' Makes the pure white pixels of bmp transparent, on a 32-bit ARGB copy when bmp has no alpha
+    ''' (Bitmap.MakeTransparent leaves every pixel opaque under libgdiplus).
+    ''' </summary>
+    Private Sub MakeWhiteTransparent(ByRef bmp As Bitmap)
+        If Not Image.IsAlphaPixelFormat(bmp.PixelFormat) Then
+            Dim copy As New Bitmap(bmp)
+            bmp.Dispose()
+            bmp = copy
+        End If
+        For x As Integer = 0 To bmp.Width - 1
+            For y As Integer = 0 To bmp.Height - 1
+                If bmp.GetPixel(x, y).ToArgb() = Color.White.ToArgb() Then bmp.SetPixel(x, y, Color.Transparent)
+            Next
+        Next
     End Sub
 
     Private Sub ButtonImageBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonImageBrowse.Click
