@@ -350,7 +350,7 @@ Public Class PDFEditBatchTests
     End Sub
 
     <Fact>
-    Public Sub SpecialCharacterPickedGoesToTheClipboard()
+    Public Sub SpecialCharacterPickedGoesByTheClipboardAndEditPasteIntoTheText()
         Dim f As PDFEditBatch.Form1 = NewForm()
         Dim picked As String = Nothing
         Dim link As LinkLabel = f.LinkLabelSpecialCharacters
@@ -366,6 +366,16 @@ Public Class PDFEditBatchTests
                           End Function)
         Assert.Equal(ChrW(169), picked)
         Assert.Equal(picked, Clipboard.GetText())
+        f.TextBoxAnnotationText.Text = "Price 5 "
+        f.TextBoxAnnotationText.SelectionStart = 8
+        f.ActiveControl = f.TextBoxAnnotationText
+        f.MenuItemPaste.PerformClick()
+        Assert.Equal("Price 5 " & picked, f.TextBoxAnnotationText.Text)
+        f.ComboBoxStamps.Text = "Paid "
+        f.ComboBoxStamps.SelectionStart = 5
+        f.ActiveControl = f.ComboBoxStamps
+        f.MenuItemPaste.PerformClick()
+        Assert.Equal("Paid " & picked, f.ComboBoxStamps.Text)
     End Sub
 
     ' Two starts of the form with its Load, each in a run of this test by a child xunit console

@@ -553,8 +553,7 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Edit menu items are enabled only for a focused TextBox. The actions are sent as keystrokes,
-    ''' which reach that TextBox once the menu closes.
+    ''' Edit menu items are enabled only for a focused TextBox.
     ''' </summary>
     Private Sub MenuEdit_Popup(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuEdit.Popup
         If TypeOf Me.ActiveControl Is TextBox Then
@@ -587,30 +586,34 @@ Partial Public Class Form1
 
     Private Sub MenuItemUndo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemUndo.Click
         Try
-            ' SendKeys can throw when no window can receive keystrokes; the failure is swallowed
-            ' so the menu click does nothing.
-            SendKeys.Send("^Z")
+            If TypeOf Me.ActiveControl Is TextBox Then CType(Me.ActiveControl, TextBox).Undo()
         Catch
         End Try
     End Sub
 
     Private Sub MenuItemCopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemCopy.Click
         Try
-            SendKeys.Send("^C")
+            If TypeOf Me.ActiveControl Is TextBox Then CType(Me.ActiveControl, TextBox).Copy()
+            If TypeOf Me.ActiveControl Is ComboBox Then Clipboard.SetText(CType(Me.ActiveControl, ComboBox).SelectedText)
         Catch
         End Try
     End Sub
 
     Private Sub MenuItemCut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemCut.Click
         Try
-            SendKeys.Send("^X")
+            If TypeOf Me.ActiveControl Is TextBox Then CType(Me.ActiveControl, TextBox).Cut()
+            If TypeOf Me.ActiveControl Is ComboBox Then
+                Clipboard.SetText(CType(Me.ActiveControl, ComboBox).SelectedText)
+                CType(Me.ActiveControl, ComboBox).SelectedText = ""
+            End If
         Catch
         End Try
     End Sub
 
     Private Sub MenuItemPaste_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemPaste.Click
         Try
-            SendKeys.Send("^V")
+            If TypeOf Me.ActiveControl Is TextBox Then CType(Me.ActiveControl, TextBox).Paste()
+            If TypeOf Me.ActiveControl Is ComboBox Then CType(Me.ActiveControl, ComboBox).SelectedText = Clipboard.GetText()
         Catch
         End Try
     End Sub
