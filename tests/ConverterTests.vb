@@ -171,15 +171,16 @@ Public Class ConverterTests
     End Sub
 
     <Theory>
-    <InlineData("a.jpg", "Jpeg")>
-    <InlineData("a.bmp", "Bmp")>
-    <InlineData("a.gif", "Gif")>
-    <InlineData("a.tif", "Tiff")>
-    Public Sub ImageConvertsToOtherFormats(ByVal dest As String, ByVal kind As String)
-        Assert.Equal(0, Convert($"in={[In]("colour.png")};out={Out(dest)}"))
+    <InlineData("colour.png", "a.jpg", "Jpeg")>
+    <InlineData("colour.png", "a.bmp", "Bmp")>
+    <InlineData("colour.png", "a.gif", "Gif")>
+    <InlineData("colour.png", "a.tif", "Tiff")>
+    <InlineData("colour.gif", "a.tif", "Tiff")>
+    Public Sub ImageConvertsToOtherFormats(ByVal source As String, ByVal dest As String, ByVal kind As String)
+        Assert.Equal(0, Convert($"in={[In](source)};out={Out(dest)}"))
         Using b As New Bitmap(Out(dest))
             Assert.Equal(kind, New ImageFormatConverter().ConvertToString(b.RawFormat))
-            Assert.Equal(160, b.Width)
+            Assert.Equal(New Size(160, 120), b.Size)
         End Using
         Assert.Empty(answered)
     End Sub
@@ -231,6 +232,7 @@ Public Class ConverterTests
     <InlineData("one.pdf", "a.png", "res=50", 413, 1)>
     <InlineData("three.pdf", "a.jpg", "width=2", 600, 3)>
     <InlineData("one.pdf", "a.tif", "res=40", 331, 1)>
+    <InlineData("one.pdf", "a.tif", "res=40;tiff=8", 331, 1)>
     <InlineData("three.pdf", "a.tif", "res=40", 331, 3)>
     Public Sub PdfRendersToImages(ByVal source As String, ByVal dest As String, ByVal sizing As String, ByVal width As Integer, ByVal pages As Integer)
         Assert.Equal(0, Convert($"in={[In](source)};out={Out(dest)};{sizing}"))
@@ -243,6 +245,10 @@ Public Class ConverterTests
             first = Out("a_00001.jpg")
         End If
         Assert.InRange(PixelWidth(first), width - 2, width + 2)
+        ' The page's white corner stays white.
+        Using b As New Bitmap(first)
+            Assert.True(b.GetPixel(2, 2).GetBrightness() > 0.9)
+        End Using
     End Sub
 
     <Fact>
@@ -257,17 +263,6 @@ Public Class ConverterTests
         File.Copy([In]("one.pdf"), Out("a.pdf"))
         Assert.Equal(0, Convert($"in={[In]("three.pdf")};out={Out("a.pdf")};ow=2"))
         Assert.Equal(4, PdfPages(Out("a.pdf")))
-    End Sub
-
-    ''' <summary>The page of a one-page PDF, by default and with tiff=8, is written white where the page is white.</summary>
-    <Theory>
-    <InlineData("res=40")>
-    <InlineData("res=40;tiff=8")>
-    Public Sub PdfPageInTiffIsNotBlack(ByVal options As String)
-        Assert.Equal(0, Convert($"in={[In]("one.pdf")};out={Out("a.tif")};{options}"))
-        Using b As New Bitmap(Out("a.tif"))
-            Assert.True(b.GetPixel(2, 2).GetBrightness() > 0.9)
-        End Using
     End Sub
 
     <Fact>
@@ -291,15 +286,6 @@ Public Class ConverterTests
         Assert.Equal(ExitStatus(300), Convert($"in={[In]("three.pdf")};out={Out("p[+ab].pdf")};err=0"))
         Assert.False(File.Exists("error"))
         Assert.Empty(Directory.GetFiles(work, "*.pdf"))
-    End Sub
-
-    <Fact>
-    Public Sub GifConvertsToTiff()
-        Assert.Equal(0, Convert($"in={[In]("colour.gif")};out={Out("a.tif")}"))
-        Using b As New Bitmap(Out("a.tif"))
-            Assert.Equal(ImageFormat.Tiff, b.RawFormat)
-            Assert.Equal(New Size(160, 120), b.Size)
-        End Using
     End Sub
 
     <Fact>
