@@ -180,16 +180,19 @@ Public Class PDFEditBatchTests
         Assert.Equal({1}, ImagePages(dest))
     End Sub
 
-    <Fact>
-    Public Sub ImageHalfTransparentWithWhiteMadeTransparentOnLaterPages()
-        Dim png As String = Path.Combine(dir, "logo.png")
+    ' A BMP file has no resolution for libgdiplus (0 dpi), where GDI+ gives 96.
+    <Theory>
+    <InlineData("png")>
+    <InlineData("bmp")>
+    Public Sub ImageHalfTransparentWithWhiteMadeTransparentOnLaterPages(format As String)
+        Dim logo As String = Path.Combine(dir, "logo." & format)
         Using b As New Bitmap(40, 20, PixelFormat.Format24bppRgb), g As Graphics = Graphics.FromImage(b)
             g.Clear(Color.White)
             g.FillRectangle(Brushes.Blue, 0, 0, 20, 20)
-            b.Save(png)
+            b.Save(logo, If(format = "bmp", ImageFormat.Bmp, ImageFormat.Png))
         End Using
         Dim f As PDFEditBatch.Form1 = NewForm()
-        f.TextBoxImageFilename.Text = png
+        f.TextBoxImageFilename.Text = logo
         f.TextBoxImageLeft.Text = "1"
         f.TextBoxImageTop.Text = "1"
         f.ComboBoxImageTransparency.SelectedIndex = 5

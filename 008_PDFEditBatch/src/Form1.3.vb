@@ -534,6 +534,9 @@ Partial Public Class Form1
 
             origfile = Me.TextBoxImageFilename.Text
             image_bmp = New Bitmap(origfile)
+            ' libgdiplus reads no resolution from BMP and some JPEG files and gives 0 dpi,
+            ' where GDI+ gives 96; the ratio below divides by it.
+            If image_bmp.HorizontalResolution = 0 Or image_bmp.VerticalResolution = 0 Then image_bmp.SetResolution(96, 96)
 
             ' This is points per image pixel: 96 dpi gives 0.75, and 300 dpi gives 0.24.
             image_ratio = 72 / image_bmp.HorizontalResolution
