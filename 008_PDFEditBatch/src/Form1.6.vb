@@ -22,6 +22,9 @@ Partial Public Class Form1
         Dim temprect As Rectangle
         gr = CreateGraphics()
         stampFont = New System.Drawing.Font("Impact", 60)
+        ' Where Impact is missing (Linux), fontconfig may give a symbol face in its place; a bold
+        ' sans-serif face of the same size is taken then.
+        If stampFont.Name <> "Impact" Then stampFont = New System.Drawing.Font(FontFamily.GenericSansSerif, 60, FontStyle.Bold)
         ' The text is measured on the form's graphics at 60 pt. Example: text measuring 300x90
         ' gives a 320x106 bitmap, with arc boxes spanning x 4 to 316 and y 4 to 102. Half of the
         ' 8-pixel pen then reaches the bitmap edge.
