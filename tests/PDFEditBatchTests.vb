@@ -127,9 +127,15 @@ Public Class PDFEditBatchTests
         f.LabelAnnotationColor.ForeColor = Color.Red
         f.ComboBoxAnnotationAlignmentDirect.SelectedIndex = 2
         f.TextBoxAnnotationFontsize.Text = "30"
-        Pick(f, Blank("in.pdf", 4))
         f.RadioButtonAnnotationPagesCustom.Checked = True
-        f.TextBoxAnnotationPagesCustom.Text = "1, 3-?"
+        ' Picking files with custom pages chosen asks for the page range.
+        Dim pickFile = Choose(f.OpenFileDialog1, Blank("in.pdf", 4))
+        Dialogs.Answering(Sub() Click(f.ButtonEditSelected), {DialogResult.OK},
+                          Function(d)
+                              If d.Text <> "Page Selection" Then Return pickFile(d)
+                              d.Controls.OfType(Of TextBox)().Single().Text = "1, 3-?"
+                              Return False
+                          End Function)
         Dim dest As String = Save(f, "out")
         Assert.Contains("Done: Operation completed.", Dialogs.Shown)
         Assert.Equal(4, Pages(dest))
@@ -169,6 +175,8 @@ Public Class PDFEditBatchTests
         Assert.Equal(Now.ToString("d") & " " & Format(Now, "dd MMM yyyy").ToUpper(), f.Placeholder("[d] [DI]", "", 0, 0))
         Assert.Equal("A0099", f.Placeholder("A[+0099]", "", 0, 0))
         Assert.Equal("A0100", f.Placeholder("A[+0099]", "", 0, 0))
+        ' An opener with no closing bracket is no placeholder.
+        Assert.Equal("A[+0099", f.Placeholder("A[+0099", "", 0, 0))
     End Sub
 
     <Fact>
@@ -214,9 +222,20 @@ Public Class PDFEditBatchTests
         f.TextBoxBarcodeText.Text = "a[+0001]"
         f.TextBoxBarcodeLeft.Text = "1"
         f.TextBoxBarcodeTop.Text = "1"
-        Dim dest As String = Run(f, Blank("in.pdf", 2), "out")
+        ' Pages whose visible area starts 36 points in from the corner of the page.
+        Dim objects As New List(Of String) From {"<< /Type /Catalog /Pages 2 0 R >>", "<< /Type /Pages /Kids [3 0 R 4 0 R 5 0 R] /Count 3 >>"}
+        For i As Integer = 1 To 3
+            objects.Add("<< /Type /Page /Parent 2 0 R /MediaBox [0 0 612 792] /CropBox [36 36 576 756] >>")
+        Next
+        Dim dest As String = Run(f, WritePdf(Path.Combine(dir, "in.pdf"), objects), "out")
         Assert.Contains("A0001", PageText(dest, 1))
         Assert.Contains("A0002", PageText(dest, 2))
+        ' The barcode stands at the same place on every page.
+        Dim words As String = Tool("pdftotext", "-bbox """ & dest & """ -")
+        Dim corner = Function(word As String) Text.RegularExpressions.Regex.Match(words, "xMin=""([\d.]+)"" yMin=""([\d.]+)""[^>]*>" & word & "<").Groups
+        Assert.Equal(Val(corner("A0001")(1).Value), Val(corner("A0003")(1).Value), 0)
+        Assert.Equal(Val(corner("A0001")(2).Value), Val(corner("A0003")(2).Value), 0)
+        Assert.True(Val(corner("A0001")(1).Value) > 0, words)
     End Sub
 
     <Fact>
@@ -240,17 +259,17 @@ Public Class PDFEditBatchTests
     End Sub
 
     <Theory>
-    <InlineData("Black", 0, 0, 0)>
-    <InlineData("White", 255, 255, 255)>
-    <InlineData("Yellow", 191, 191, 64)>
-    Public Sub RedactionBoxOnAllPages(colour As String, r As Integer, g As Integer, b As Integer)
+    <InlineData("Black", "2", 0, 0, 0)>
+    <InlineData("White", "2", 255, 255, 255)>
+    <InlineData("Yellow", "2 cm", 191, 191, 64)>
+    Public Sub RedactionBoxOnAllPages(colour As String, width As String, r As Integer, g As Integer, b As Integer)
         Dim f As PDFEditBatch.Form1 = NewForm()
         f.RadioButtonRedactBlack.Checked = colour = "Black"
         f.RadioButtonRedactionWhite.Checked = colour = "White"
         f.RadioButtonRedactionHighlightYellow.Checked = colour = "Yellow"
         f.TextBoxRedactionLeft.Text = "1"
         f.TextBoxRedactionTop.Text = "1"
-        f.TextBoxRedactionWidth.Text = "2"
+        f.TextBoxRedactionWidth.Text = width
         f.TextBoxRedactionHeight.Text = "1"
         Dim dest As String = Run(f, Blank("in.pdf", 2, dark:=True), "out")
         For page As Integer = 1 To 2
@@ -268,8 +287,10 @@ Public Class PDFEditBatchTests
         Blank("in/sub/b.pdf", 2)
         Blank("in/sub/deep/c.pdf", 1)
         Dim f As PDFEditBatch.Form1 = NewForm()
-        f.CheckBoxEditSubfolders.Checked = True
         Dialogs.Answering(Sub() Click(f.ButtonEditFolder), {DialogResult.OK}, Choose(f.FolderBrowserDialog1, Path.Combine(dir, "in")))
+        Assert.Equal("1", f.LabelEditNumberFiles.Text)
+        ' Ticking the subfolders box afterwards searches the chosen folder again.
+        Dialogs.Answering(Sub() Click(f.CheckBoxEditSubfolders), {DialogResult.OK})
         Assert.Equal("3", f.LabelEditNumberFiles.Text)
         f.TextBoxAnnotationText.Text = "[ff] [p]"
         Dim out As String = Path.Combine(dir, "out")
@@ -341,10 +362,12 @@ Public Class PDFEditBatchTests
         Dim o As New PDFEditBatch.FormOtherOptions()
         o.Show()
         o.TextBoxOtherNumberPages.Text = "3"
+        o.ComboBoxOtherPapersize.SelectedIndex = 1
         Dialogs.Answering(AddressOf o.ButtonOtherOK.PerformClick, {DialogResult.OK}, Choose(o.SaveFileDialog1, Path.Combine(dir, "blank")))
         Assert.Contains("Blank File Creation: Completed.", Dialogs.Shown)
-        ' The form adds its first page before the loop adds the three asked for.
-        Assert.Equal(4, Pages(Path.Combine(dir, "blank.pdf")))
+        Assert.Equal(3, Pages(Path.Combine(dir, "blank.pdf")))
+        ' Legal, 8.5 x 14 inches, on every page.
+        Assert.Equal(3, Text.RegularExpressions.Regex.Matches(Tool("pdfinfo", "-f 1 -l 3 """ & Path.Combine(dir, "blank.pdf") & """"), "size:\s+612 x 1008 pts").Count)
         o.TextboxSourceFile.Text = Blank("template.pdf", 2)
         o.TextBoxOtherNumberPages2.Text = "5"
         Dialogs.Answering(AddressOf o.ButtonOtherOK2.PerformClick, {DialogResult.OK}, Choose(o.SaveFileDialog1, Path.Combine(dir, "copies")))

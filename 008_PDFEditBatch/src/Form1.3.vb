@@ -382,7 +382,7 @@ Partial Public Class Form1
         '----------------
         If editmatrix(5) = True Then
 
-            redaction_width = CDbl(TextBoxRedactionWidth.Text) * 72 / cm
+            redaction_width = Val(TextBoxRedactionWidth.Text) * 72 / cm
             redaction_height = Val(TextBoxRedactionHeight.Text) * 72 / cm
 
             ' This releases the bitmap from the previous run before a new one is made.
@@ -713,7 +713,7 @@ Partial Public Class Form1
         ToolStripStatusLabel1.Text = ""
         Me.Cursor = Cursors.Default
 
-        LabelEditSourceFolder.Text = FolderBrowserDialog1.SelectedPath
+        LabelEditSourceFolder.Text = origfolder
         ToolTip2.SetToolTip(LabelEditSourceFolder, LabelEditSourceFolder.Text)
         LabelEditNumberFiles.Text = nrFiles
         ButtonEditStop.Enabled = False
@@ -755,6 +755,7 @@ Partial Public Class Form1
                     MessageBox.Show("Incorrect entry.", "Incorrect Entry", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Exit Sub
                 End If
+                TextBoxAnnotationPagesCustom.Text = res
             End If
 
             CheckBoxEditSubfolders.Checked = False

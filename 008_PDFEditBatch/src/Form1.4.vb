@@ -16,6 +16,7 @@ Partial Public Class Form1
     FolderBrowserDialog1.ShowNewFolderButton = True
     If (FolderBrowserDialog1.ShowDialog() = DialogResult.OK) Then
       Application.DoEvents()
+      LabelEditSourceFolder.Text = FolderBrowserDialog1.SelectedPath
 
       If filenamearray.GetUpperBound(0) >= 0 Then
         Array.Clear(filenamearray, 0, filenamearray.GetUpperBound(0))
@@ -88,7 +89,7 @@ Partial Public Class Form1
 
       Array.Sort(filenamearray)
       LabelEditNumberFiles.Text = nrFiles
-      LabelEditNumberFolders.Text = nrFolders
+      LabelEditNumberFolders.Text = If(CheckBoxEditSubfolders.Checked, nrFolders + 1, nrFolders)
     End If
   End Sub
 

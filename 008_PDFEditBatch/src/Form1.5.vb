@@ -60,6 +60,7 @@ Partial Public Class Form1
         Dim tmpres = createpagematrix(totalpagecount)
         If tmpres <> "" Then
             MessageBox.Show(tmpres, "Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            pdf.Dispose()
             Return -1
         End If
 
@@ -375,11 +376,16 @@ Partial Public Class Form1
                                 Application.DoEvents()
                                 page.Canvas.DrawBarcode(postnet, barcode_left, barcode_top)
                         End Select
+                        ' The origin is taken off again, so the next page starts from the position entered.
+                        barcode_left = barcode_left - page_left
+                        barcode_top = barcode_top - page_top
                     Catch ex As Exception
                         ' Data a symbology cannot encode throws here. The whole run aborts and the
                         ' partly written destination is closed.
                         MessageBox.Show(ex.Message, "Error in Barcode", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                        pdf.Dispose()
                         fs.Close()
+                        ToolStripProgressBar2.Visible = False
                         Return -1
                     End Try
                 End If

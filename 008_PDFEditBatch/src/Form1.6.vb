@@ -470,11 +470,12 @@ Partial Public Class Form1
 
         ' Serial token: the digits after "[+" give both the start value and the minimum width.
         ' With incrementserial at 0, "[+0001]" gives "0001", then "0002" on the next call; "[+99]"
-        ' gives "99", then "100", since padding never truncates.
+        ' gives "99", then "100", since padding never truncates. With no closing "]" the text stays
+        ' as it is.
         Dim len1, len2, y As Integer
         Dim increment As Integer
         x = txt.IndexOf("[+", 0)
-        If x > -1 Then
+        If x > -1 AndAlso txt.IndexOf("]", Math.Min(x + 3, txt.Length)) > -1 Then
             increment = 1
             oldl = txt.Substring(0, x)
             oldr = txt.Substring(x + 2)

@@ -25,7 +25,7 @@ Public Class FormOtherOptions
     End Sub
 
     ''' <summary>
-    ''' Builds a blank multi-page PDF from the page count and the Landscape box.
+    ''' Builds a blank multi-page PDF from the page count, the paper size and the Landscape box.
     ''' </summary>
     Private Sub ButtonOtherOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOtherOK.Click
         Dim intCounter, intPages As Integer
@@ -53,9 +53,12 @@ Public Class FormOtherOptions
 
         'Create Blank Pages
         For intCounter = 1 To intPages
-            'Paper Size
-            NewPage = Doc.AddPage
+            'Paper Size (the first page is the one added before the loop)
+            If intCounter > 1 Then NewPage = Doc.AddPage
             NewPage.Size = O2S.Components.PDF4NET.PDFPageSize.pageLetter
+            ' Legal is 8.5 x 14 inches and A4 210 x 297 mm, in points.
+            If ComboBoxOtherPapersize.SelectedIndex = 1 Then NewPage.Height = 1008
+            If ComboBoxOtherPapersize.SelectedIndex = 2 Then NewPage.Width = 595 : NewPage.Height = 842
             'Landscape 
             If checkboxLandscape.Checked = True Then NewPage.Orientation = O2S.Components.PDF4NET.PDFPageOrientation.Landscape
         Next
