@@ -19,7 +19,7 @@ Public Class ConverterTests
         Directory.Delete(work, True)
     End Sub
 
-    ''' <summary>colour.png/.bmp/.gif/.jpg (160 x 120), one.tif, pages.tif (3 pages), one.pdf and three.pdf.</summary>
+    ''' <summary>colour.png/.bmp/.gif/.jpg (160 x 120), odd.png (159 x 120, navy), one.tif, pages.tif (3 pages), one.pdf, three.pdf and short.dat (2 bytes).</summary>
     Private Shared Sub MakeInputs(ByVal dir As String)
         Directory.CreateDirectory(dir)
         Dim pages As New List(Of Bitmap)
@@ -35,10 +35,17 @@ Public Class ConverterTests
         For Each kind In {Imaging.ImageFormat.Png, Imaging.ImageFormat.Bmp, Imaging.ImageFormat.Gif, Imaging.ImageFormat.Jpeg}
             pages(0).Save(Path.Combine(dir, "colour." & If(kind.Equals(Imaging.ImageFormat.Jpeg), "jpg", kind.ToString().ToLower())), kind)
         Next
+        Using odd As New Bitmap(159, 120)
+            Using g = Graphics.FromImage(odd)
+                g.Clear(Color.Navy)
+            End Using
+            odd.Save(Path.Combine(dir, "odd.png"), Imaging.ImageFormat.Png)
+        End Using
         WriteTiff(Path.Combine(dir, "one.tif"), pages.Take(1).ToList())
         WriteTiff(Path.Combine(dir, "pages.tif"), pages)
         File.WriteAllText(Path.Combine(dir, "bad.png"), "not a picture")
         File.WriteAllText(Path.Combine(dir, "bad.pdf"), "not a PDF")
+        File.WriteAllText(Path.Combine(dir, "short.dat"), "II")
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Help_LanroFen.pdf"), Path.Combine(dir, "one.pdf"))
         Tool("qpdf", $"--empty --pages {dir}/one.pdf {dir}/one.pdf {dir}/one.pdf -- {dir}/three.pdf")
         pages.ForEach(Sub(b) b.Dispose())
@@ -195,13 +202,18 @@ Public Class ConverterTests
     <InlineData("6", 7, 8, 1)>
     <InlineData("8", 5, 8, 1)>
     <InlineData("52", 3, 1, 2)>
-    Public Sub ImageConvertsToTiffWithEachCode(ByVal code As String, ByVal compression As Integer, ByVal bits As Integer, ByVal fillOrder As Integer)
-        Assert.Equal(0, Convert($"in={[In]("colour.png")};out={Out("a.tif")};tiff={code}"))
+    <InlineData("7", 5, 8, 1, "odd.png")>
+    Public Sub ImageConvertsToTiffWithEachCode(ByVal code As String, ByVal compression As Integer, ByVal bits As Integer, ByVal fillOrder As Integer, Optional ByVal source As String = "colour.png")
+        Assert.Equal(0, Convert($"in={[In](source)};out={Out("a.tif")};tiff={code}"))
         Assert.Equal({"DEMO VERSION"}, answered)
         Assert.Equal(compression, TiffTag(Out("a.tif"), 259))
         Assert.Equal(bits, TiffTag(Out("a.tif"), 258))
         Assert.Equal(fillOrder, Math.Max(1, TiffTag(Out("a.tif"), 266)))
-        Assert.Equal(160, PixelWidth(Out("a.tif")))
+        ' Whole to the last pixel of the last row (rows of 159 pixels are padded to 480 bytes).
+        Using picture As New Bitmap([In](source)), b As New Bitmap(Out("a.tif"))
+            Assert.Equal(picture.Size, b.Size)
+            Assert.Equal(picture.GetPixel(picture.Width - 1, picture.Height - 1).GetBrightness() > 0.5, b.GetPixel(b.Width - 1, b.Height - 1).GetBrightness() > 0.5)
+        End Using
     End Sub
 
     <Theory>
@@ -271,6 +283,9 @@ Public Class ConverterTests
         Assert.Equal(106, Convert($"in={[In]("bad.pdf")};out={Out("a.pdf")};ow=2;err=0"))
         Assert.Equal(3, PdfPages(Out("a.pdf")))
         Assert.Contains("Error: Append PDF failed.", File.ReadAllText(Directory.GetFiles(Out("home/.config/LanroFenErrorLog"), "*.txt").Single()))
+        ' With no existing PDF the failed append ends the same way and leaves no file.
+        Assert.Equal(106, Convert($"in={[In]("bad.pdf")};out={Out("b.pdf")};ow=2;err=0"))
+        Assert.False(File.Exists(Out("b.pdf")))
     End Sub
 
     <Fact>
@@ -279,6 +294,9 @@ Public Class ConverterTests
         Assert.Equal(0, Convert($"in={[In]("three.pdf")};out={Out("a.tif")};ow=2;res=40"))
         Assert.Equal(6, Frames(Out("a.tif")))
         Assert.Equal(160, PixelWidth(Out("a.tif")))
+        ' A picture is added as a page too.
+        Assert.Equal(0, Convert($"in={[In]("colour.png")};out={Out("a.tif")};ow=2"))
+        Assert.Equal(7, Frames(Out("a.tif")))
     End Sub
 
     <Fact>
@@ -305,6 +323,7 @@ Public Class ConverterTests
     <InlineData("in=none.png;out=a.pdf;err=0", 105, "Source file does not exist.")>
     <InlineData("in=one.pdf;out=a.pdf;err=0", 106, "PDF-to-PDF not allowed (except append or serialize).")>
     <InlineData("in=bad.png;out=a.pdf;err=0", 107, "Cannot open file.")>
+    <InlineData("in=short.dat;out=a.pdf;err=0", 107, "Cannot open file.")>
     <InlineData("in=colour.png;out=nodir/a.pdf;err=0", 200, "SavePDF2")>
     <InlineData("in=colour.png;out=colour.jpg;err=0", 300, "Output file already exists. No overwrite.")>
     Public Sub ErrorsEndWithTheirCodeAndALogLine(ByVal options As String, ByVal code As Integer, ByVal logged As String)

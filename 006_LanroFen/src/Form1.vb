@@ -81,6 +81,7 @@ Public Class Form1
             ' the parent folder as its base, where its assemblies are not found.
             myprocess.StartInfo.FileName = Application.StartupPath + IO.Path.DirectorySeparatorChar + "Image2PDF.exe"
             myprocess.Start()
+            myprocess.Close()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -96,6 +97,7 @@ Public Class Form1
             End If
             myprocess.StartInfo.FileName = Application.StartupPath + IO.Path.DirectorySeparatorChar + "PDF2Image.exe"
             myprocess.Start()
+            myprocess.Close()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -112,6 +114,7 @@ Public Class Form1
             End If
             myprocess.StartInfo.FileName = Application.StartupPath + IO.Path.DirectorySeparatorChar + "PDFConcat.exe"
             myprocess.Start()
+            myprocess.Close()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -127,6 +130,7 @@ Public Class Form1
             End If
             myprocess.StartInfo.FileName = Application.StartupPath + IO.Path.DirectorySeparatorChar + "PDFEditBatch.exe"
             myprocess.Start()
+            myprocess.Close()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -142,6 +146,7 @@ Public Class Form1
             End If
             myprocess.StartInfo.FileName = Application.StartupPath + IO.Path.DirectorySeparatorChar + "PDFEditVisual.exe"
             myprocess.Start()
+            myprocess.Close()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -289,6 +294,7 @@ Public Class Form1
             End If
             myprocess.StartInfo.FileName = Application.StartupPath + IO.Path.DirectorySeparatorChar + "PDFSplit.exe"
             myprocess.Start()
+            myprocess.Close()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -309,6 +315,7 @@ Public Class Form1
             End If
             myprocess.StartInfo.FileName = Application.StartupPath + IO.Path.DirectorySeparatorChar + "PDF2PDFA.exe"
             myprocess.Start()
+            myprocess.Close()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -334,6 +341,7 @@ Public Class Form1
             End If
             myprocess.StartInfo.FileName = Application.StartupPath + IO.Path.DirectorySeparatorChar + "AppendPDF2005.exe"
             myprocess.Start()
+            myprocess.Close()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

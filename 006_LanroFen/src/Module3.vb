@@ -847,7 +847,7 @@ Module Module3
 
     Public Declare Function tiffinfopagebyindexex Lib "TIFFTEK2.DLL" (ByVal filename As String, ByRef tinfo As TiffDataEx, ByVal pageIndex As Integer) As Integer
     ''' <summary>
-    ''' resimg is passed ByVal here, while the other declarations pass imgdes ByRef.
+    ''' resimg is passed ByRef, as in the other declarations that take an imgdes.
     ''' </summary>
-    Public Declare Function addtext Lib "TIFFTEK2.DLL" (ByVal color As Integer, ByVal pointsize As Integer, ByVal font As String, ByVal text As String, ByVal resimg As imgdes) As Integer
+    Public Declare Function addtext Lib "TIFFTEK2.DLL" (ByVal color As Integer, ByVal pointsize As Integer, ByVal font As String, ByVal text As String, ByRef resimg As imgdes) As Integer
 End Module

@@ -267,6 +267,8 @@ Module ModuleStart
                     closingprogram()
                     Exit Sub
                 End If
+                excode = 0
+                closingprogram()
 
 
             Else ' Append PDF
@@ -302,13 +304,13 @@ Module ModuleStart
             If ext_source <> ".tif" And ext_source <> ".pdf" And ext_source <> ".png" _
              And ext_source <> ".gif" And ext_source <> ".jpg" And ext_source <> ".bmp" Then
 
-                fStream = New FileStream(sourcefile, FileMode.Open)
+                fStream = New FileStream(sourcefile, FileMode.Open, FileAccess.Read)
                 binRead = New BinaryReader(fStream, System.Text.Encoding.ASCII)
 
                 NumBytesRead = 0
                 fileheader = ""
                 For NumBytesRead = 0 To 2
-                    fileheader = fileheader & Strings.Chr(binRead.Read)
+                    fileheader = fileheader & Strings.ChrW(binRead.Read)
                 Next NumBytesRead
                 fStream.Close()
                 binRead.Close()
@@ -326,21 +328,21 @@ Module ModuleStart
 
                     ' Append only support by TIFF or PDF
 
-                    If ext_dest = ".png" Or ext_source = ".gif" Or ext_source = ".jpg" _
-                 Or ext_source = ".bmp" Then
+                    If ext_dest = ".png" Or ext_dest = ".gif" Or ext_dest = ".jpg" _
+                 Or ext_dest = ".bmp" Then
                         writelogfile(sourcefile, "Append only supported for TIFF and PDF files.")
                         excode = 300
                         closingprogram()
                         Exit Sub
                     Else
 
-                        fStream = New FileStream(destfile, FileMode.Open)
+                        fStream = New FileStream(destfile, FileMode.Open, FileAccess.Read)
                         binRead = New BinaryReader(fStream, System.Text.Encoding.ASCII)
 
                         NumBytesRead = 0
                         fileheader = ""
                         For NumBytesRead = 0 To 2
-                            fileheader = fileheader & Strings.Chr(binRead.Read)
+                            fileheader = fileheader & Strings.ChrW(binRead.Read)
                         Next NumBytesRead
                         fStream.Close()
                         binRead.Close()
@@ -417,6 +419,7 @@ Module ModuleStart
                                 System.IO.File.Copy(tmpfile, sourcefile)
                             End If
                         End If
+                        System.IO.File.Delete(tmpfile)
                     Else
                         resp = processmultipageTiff(sourcefile, destfile)
                     End If
@@ -552,9 +555,9 @@ Module ModuleStart
             ElseIf ext_dest = ".jpg" Or ext_dest = ".jpeg" Then
                 bmp.Save(destfile, System.Drawing.Imaging.ImageFormat.Jpeg)
             ElseIf ext_dest = ".tif" Or ext_dest = ".tiff" Then
-                ' Code 0 lets GDI+ write the TIFF. Any other code goes through createvimage, which
-                ' disposes bmp, and then through processsinglepageOther.
-                If Tiffcompression = 0 Then
+                ' Code 0 lets GDI+ write the TIFF unless appending. Any other code, and an append, goes
+                ' through createvimage, which disposes bmp, and then through processsinglepageOther.
+                If Tiffcompression = 0 And Not append Then
                     ' libgdiplus writes no indexed bitmap as TIFF, so such a bitmap is saved from a
                     ' 24-bit copy.
                     If (bmp.PixelFormat And Imaging.PixelFormat.Indexed) <> 0 Then
@@ -662,10 +665,10 @@ Module ModuleStart
         destn = dest
         newdestfile = False
 
-        ' destname collects the pages when the output is PDF. convertTiff2PDF deletes it after
-        ' use, so with numbered PDF output each page recreates it with savetif and is converted on
-        ' its own.
-        destname = Path.GetTempFileName
+        ' destname collects the pages when the output is PDF (other outputs take no temp file).
+        ' convertTiff2PDF deletes it after use, so with numbered PDF output each page recreates it
+        ' with savetif and is converted on its own.
+        If ext_dest = ".pdf" Then destname = Path.GetTempFileName
 
         For i = 0 To nrpages - 1
 
@@ -827,6 +830,7 @@ Module ModuleStart
                     If File.Exists(dn) Then If Not serialoverwrite Then Return "Serialization: Overwrite option not set."
                 End If
                 resp = savebitmap(dn)
+                bmp.Dispose()
                 If resp <> "" Then Return "ProcessMultiTiffSave3"
 
             End If
@@ -1014,8 +1018,9 @@ Module ModuleStart
 
             tmpfile = ""
 
-            ' sourcebits is 24 after createvimage, so codes below 6 always convert to 1 bit here.
-            If Tiffcompression < 6 Then
+            ' sourcebits is 24 after createvimage, so codes 1 to 5 always convert to 1 bit here. Code
+            ' 0 (an append) keeps the colours.
+            If Tiffcompression > 0 And Tiffcompression < 6 Then
                 ' If compression is NOT the same as the source then if source file
                 ' has more than 1-bit, change to 1-bit.
                 If sourcebits > 1 Then
@@ -1233,6 +1238,7 @@ Module ModuleStart
                     If File.Exists(dn) Then If Not serialoverwrite Then Return "Serialization: Overwrite option not set."
                 End If
                 resp = savebitmap(dn)
+                bmp.Dispose()
                 If resp <> "" Then Return "ProcessMultiPDF " & resp
             End If
         Next
@@ -1516,7 +1522,7 @@ Module ModuleStart
                 ' Get scan0, the hidden data in the System.Drawing.Bitmap.
                 Dim SourcePtr As System.IntPtr = DrawBitmap.Scan0
 
-                CopyBitmaptoVicImage(vimage.ibuff, SourcePtr, bmp.Width * bmp.Height * bits / 8)
+                CopyBitmaptoVicImage(vimage.ibuff, SourcePtr, DrawBitmap.Stride * bmp.Height)
 
                 ' Finally, unlock System.Drawing.Bitmap memory.
                 bmp.UnlockBits(DrawBitmap)
@@ -1725,6 +1731,8 @@ Module ModuleStart
                 If fn = "error" Then Return 2
                 If Not overwrite Then
                     If File.Exists(fn) Then
+                        pdfdoc.Dispose()
+                        pdffi.Dispose()
                         Return 1
                     End If
                 End If
@@ -1963,10 +1971,11 @@ Module ModuleStart
             pdfexiststream2 = Nothing
             stream?.Close()
             stream = Nothing
-            ' On failure the first input is restored from the temp copy taken above.
+            ' On failure the first input is restored from the temp copy taken above; when there was
+            ' none, the output begun here is deleted.
             If System.IO.File.Exists(inputfilename1) Then
                 System.IO.File.Delete(inputfilename1)
-                System.IO.File.Copy(outfile, inputfilename1)
+                If existfile Then System.IO.File.Copy(outfile, inputfilename1)
             End If
             Return False
         End Try
