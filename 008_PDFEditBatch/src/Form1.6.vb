@@ -31,6 +31,7 @@ Partial Public Class Form1
         sz = gr.MeasureString(stamptext, stampFont)
         If Not bmp_stamp Is Nothing Then bmp_stamp.Dispose() : bmp_stamp = Nothing
         bmp_stamp = New Bitmap(CInt(sz.Width + 20), CInt(sz.Height + 16), Imaging.PixelFormat.Format24bppRgb)
+        gr.Dispose()
         gr = System.Drawing.Graphics.FromImage(bmp_stamp)
         stampWidth = CInt(sz.Width + 8)
         stampHeight = CInt(sz.Height + 4)
@@ -62,6 +63,7 @@ Partial Public Class Form1
         gr.DrawPath(borderPen, stampPath)
         gr.DrawString(stamptext, stampFont, New SolidBrush(Color.DarkBlue), 14, 8)
         gr.Dispose()
+        stampFont.Dispose() : borderPen.Dispose() : stampPath.Dispose()
 
         MakeWhiteTransparent(bmp_stamp)
     End Sub

@@ -32,6 +32,7 @@ Partial Public Class Form1
       ' The measured size is scaled by 0.72 / 0.96 = 0.75. A 400 x 150 measurement gives a 300 x
       ' 112 bitmap, because CType rounds 112.5 to the even integer.
       bm = New Bitmap(CType(path_size.Width * 0.72 / 0.96, Integer), CType(path_size.Height * 0.72 / 0.96, Integer), Drawing.Imaging.PixelFormat.Format24bppRgb)
+      g.Dispose()
       g = Graphics.FromImage(bm)
       g.Clear(Color.White)
       ' The path is stroked black and then filled white, in that order. The fill covers the
@@ -95,11 +96,13 @@ Partial Public Class Form1
       Next i
       ' translate text
       bm2 = New Bitmap(CType(-2 * X, Integer), CType(-2 * Y, Integer))
+      g.Dispose()
       g = Graphics.FromImage(bm2)
       g.Clear(Color.White)
       ' keep only the first 3 corners to duplicate the bitmap 
       ReDim Preserve pts(2)
       g.DrawImage(bm, pts)
+      g.Dispose() : bm.Dispose() : f.Dispose() : gp.Dispose()
       ' White is both the background and the path fill, so making it transparent leaves only the
       ' black outline visible.
       bm2.MakeTransparent(Color.White)
