@@ -144,11 +144,16 @@ Public Class AppendPDFTests
     Public Sub NoPagesSelectedLeavesTheFileOut()
         ListCheckedAThenB()
         Dim output As String = Path.Combine(dir, "out.pdf")
+        Dim canMoveOrView As Boolean
         Dim ok = Append(output, DialogResult.Yes,
             Sub(f)
                 f.ButtonRefresh.PerformClick()
+                ' A click on the list that leaves no page selected moves and views nothing.
+                Click(f.ListBox2)
+                canMoveOrView = f.Button1.Enabled Or f.Button3.Enabled Or f.Button4.Enabled Or f.ButtonView.Enabled
                 f.ButtonOK.PerformClick()
             End Sub)
+        Assert.False(canMoveOrView)
         Assert.True(ok)
         Assert.Equal({300, 301, 302, 303}, Widths(output))
     End Sub

@@ -40,8 +40,8 @@ Public Module Dialogs
         End Try
     End Sub
 
-    ''' <summary>Clicks the button the way a click does, through its Click handlers.</summary>
-    Public Sub Click(ByVal button As Button)
+    ''' <summary>Clicks the button (or other control) the way a click does, through its Click handlers.</summary>
+    Public Sub Click(ByVal button As Control)
         GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(button, {EventArgs.Empty})
     End Sub
 

@@ -164,7 +164,7 @@ Public Class FormPages
     End Sub
 
     Private Sub ListBox2_Click1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox2.Click
-        If ListBox2.Items.Count > 1 Then
+        If ListBox2.Items.Count > 1 And ListBox2.SelectedItems.Count = 1 Then
             Button3.Enabled = True
             Button4.Enabled = True
             Button1.Enabled = True
@@ -173,7 +173,7 @@ Public Class FormPages
             Button4.Enabled = False
             Button1.Enabled = False
         End If
-        ButtonView.Enabled = True
+        ButtonView.Enabled = ListBox2.SelectedItems.Count = 1
 
     End Sub
 
