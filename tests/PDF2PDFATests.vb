@@ -28,8 +28,10 @@ Public Class PDF2PDFATests
         Dim f = NewForm(2)
         Answering(Sub() Click(f.ButtonConvertSelectedFiles), """a.pdf"" ""b.pdf""")
         f.FolderBrowserDialog1.SelectedPath = output
-        Answering(Sub() Click(f.ButtonConvertOK))
+        ' Stop is clicked while the folder is asked for, and the abort question answered No: the run goes on.
+        Answering(Sub() Click(f.ButtonConvertOK), look:=Sub(dialog) Click(f.ButtonConvertStop))
 
+        Assert.Single(Dialogs.Shown.Where(Function(s) s.StartsWith("Stop:")))
         Assert.Contains("Done: Conversion completed.", Dialogs.Shown)
         Assert.Equal({"a.pdf", "b.pdf"}, PDFSplitTests.Names(output))
         Assert.Equal({100, 200}, PDFSplitTests.Widths(Path.Combine(output, "a.pdf")))

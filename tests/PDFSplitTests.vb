@@ -52,8 +52,10 @@ Public Class PDFSplitTests
         f.TextBoxStartingNumber.Text = "0098"
         Answering(Sub() Click(f.ButtonSelectFile), """a.pdf"" ""b.pdf""")
         f.FolderBrowserDialog1.SelectedPath = output
-        Answering(Sub() Click(f.ButtonOK))
+        ' Stop is clicked while the folder is asked for, and the abort question answered No: the run goes on.
+        Answering(Sub() Click(f.ButtonOK), look:=Sub(dialog) Click(f.ButtonStop))
 
+        Assert.Single(Dialogs.Shown.Where(Function(s) s.StartsWith("Stop:")))
         Assert.Contains("Done: Conversion completed.", Dialogs.Shown)
         Assert.Equal({"a-0098.pdf", "a-0099.pdf", "a-0100.pdf", "b-0098.pdf"}, Names(output))
         Assert.Equal({100, 200, 300, 400}, Names(output).SelectMany(Function(n) Widths(Path.Combine(output, n))).ToArray())

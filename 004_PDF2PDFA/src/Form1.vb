@@ -231,6 +231,7 @@ Public Class Form1
                             ButtonConvertOK.Enabled = True
                             Exit Sub
                         Else
+                            abort = False
                             Me.Cursor = Cursors.WaitCursor
                         End If
                     End If

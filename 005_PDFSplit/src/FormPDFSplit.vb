@@ -235,6 +235,7 @@ Public Class FormPDFSplit
                                 ButtonOK.Enabled = True
                                 Return
                             Else
+                                abort = False
                                 Cursor = Cursors.WaitCursor
                             End If
                         End If
@@ -281,6 +282,7 @@ Public Class FormPDFSplit
                                     ButtonOK.Enabled = True
                                     Return
                                 Else
+                                    abort = False
                                     Cursor = Cursors.WaitCursor
                                 End If
                             End If
