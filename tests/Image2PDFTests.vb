@@ -35,10 +35,10 @@ Public Class Image2PDFTests
     End Function
 
     ''' <summary>
-    ''' Writes an uncompressed RGB TIFF of pages pages, 64 x 32 pixels at 64 dpi (1 x 0.5 in), left
-    ''' half dark: in one strip, or in 16 x 16 tiles, which System.Drawing (libgdiplus) cannot open.
+    ''' Writes an uncompressed RGB TIFF of pages pages, 64 x 32 pixels at 64 dpi (1 x 0.5 in) or ydpi
+    ''' down, left half dark: in one strip, or in 16 x 16 tiles, which System.Drawing (libgdiplus) cannot open.
     ''' </summary>
-    Private Function Tiff(ByVal name As String, ByVal pages As Integer, ByVal tiled As Boolean) As String
+    Private Function Tiff(ByVal name As String, ByVal pages As Integer, ByVal tiled As Boolean, Optional ByVal ydpi As Integer = 64) As String
         Dim file = Path.Combine(work, name)
         Directory.CreateDirectory(Path.GetDirectoryName(file))
         Using s As New FileStream(file, FileMode.Create), w As New BinaryWriter(s)
@@ -56,6 +56,7 @@ Public Class Image2PDFTests
                 w.Write(64) : w.Write(1)                                  ' 64 dpi at extra + 6
                 For t = 0 To 7 : w.Write(data + t * 768) : Next           ' tile offsets at extra + 14
                 For t = 0 To 7 : w.Write(768) : Next                      ' tile sizes at extra + 46
+                w.Write(ydpi) : w.Write(1)                                ' ydpi at extra + 78
                 Dim ifd = CInt(s.Position)
                 s.Position = link
                 w.Write(ifd)
@@ -66,7 +67,7 @@ Public Class Image2PDFTests
                 Dim entries = {{256, 4, 1, 64}, {257, 4, 1, 32}, {258, 3, 3, extra}, {259, 3, 1, 1}, {262, 3, 1, 2},
                                {layout(0, 0), layout(0, 1), layout(0, 2), layout(0, 3)}, {277, 3, 1, 3},
                                {layout(1, 0), layout(1, 1), layout(1, 2), layout(1, 3)}, {layout(2, 0), layout(2, 1), layout(2, 2), layout(2, 3)},
-                               {282, 5, 1, extra + 6}, {283, 5, 1, extra + 6}, {296, 3, 1, 2}}
+                               {282, 5, 1, extra + 6}, {283, 5, 1, extra + 78}, {296, 3, 1, 2}}
                 Dim rows = Enumerable.Range(0, entries.GetLength(0)).Select(Function(r) Enumerable.Range(0, 4).Select(Function(c) entries(r, c)).ToArray()).ToList()
                 If tiled Then rows.Add({layout(3, 0), layout(3, 1), layout(3, 2), layout(3, 3)})
                 rows = rows.OrderBy(Function(r) r(0)).ToList()
@@ -98,13 +99,18 @@ Public Class Image2PDFTests
         Picture("b.bmp", 192, 96, Imaging.ImageFormat.Bmp)
         Picture("c.gif", 96, 48, Imaging.ImageFormat.Gif)
         Picture("d.jpg", 480, 96, Imaging.ImageFormat.Jpeg)
+        Tiff("e.tif", 1, tiled:=False, ydpi:=128)
         Dim output = Directory.CreateDirectory(Path.Combine(work, "out")).FullName
         Dim f = NewForm(0)
-        Answering(Sub() Click(f.ButtonConvertSelectedFiles), """a.png"" ""b.bmp"" ""c.gif"" ""d.jpg""")
-        Assert.Equal("4", f.LabelConvertNumberFiles.Text)
+        Answering(Sub() Click(f.ButtonConvertSelectedFiles), """a.png"" ""b.bmp"" ""c.gif"" ""d.jpg"" ""e.tif""")
+        Assert.Equal("5", f.LabelConvertNumberFiles.Text)
         f.FolderBrowserDialog1.SelectedPath = output
+        ' Stop is pressed as the first file starts, and its question answered No: the run goes on.
+        Dim pressed = False
+        AddHandler f.ToolStripStatusLabel1.TextChanged, Sub() If Not pressed AndAlso f.ToolStripStatusLabel1.Text <> "" Then pressed = True : Click(f.ButtonConvertStop)
         Answering(Sub() Click(f.ButtonConvertOK))
 
+        Assert.Single(Dialogs.Shown, Function(s) s = "Stop: OK to abort the process?")
         Assert.Contains("Done: Conversion completed.", Dialogs.Shown)
         Assert.Contains(Dialogs.Shown, Function(s) s.StartsWith("Trial Version: Created with DEMO version"))
         ' The pictures carry 96 dpi (or none, taken as 96): 72 points per 96 pixels.
@@ -112,6 +118,7 @@ Public Class Image2PDFTests
         Assert.Equal({"144 x 72"}, PageSizes(Path.Combine(output, "b.pdf")))
         Assert.Equal({"72 x 36"}, PageSizes(Path.Combine(output, "c.pdf")))
         Assert.Equal({"360 x 72"}, PageSizes(Path.Combine(output, "d.pdf")))
+        Assert.Equal({"72 x 18"}, PageSizes(Path.Combine(output, "e.pdf")))      ' 64 x 32 pixels at 64 x 128 dpi
         Assert.Equal(1, Directory.GetFiles(output).Count(AddressOf HasDemoNotice))
     End Sub
 

@@ -276,6 +276,7 @@ Partial Public Class Form1
                             ButtonConvertOK.Enabled = True
                             Exit Sub
                         Else
+                            abort = False
                             Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
                         End If
                     End If
@@ -341,7 +342,7 @@ Partial Public Class Form1
                             ' fails, and the outer Catch reports the file.
                             img = New System.Drawing.Bitmap(inputfilename)
                         Catch ex As Exception
-                            Dim fs2 As New FileStream(inputfilename, FileMode.Open)
+                            Dim fs2 As New FileStream(inputfilename, FileMode.Open, FileAccess.Read)
                             Dim br1 As New BinaryReader(fs2, System.Text.Encoding.ASCII)
                             i = 0
                             strtemp = ""
@@ -363,6 +364,7 @@ Partial Public Class Form1
                                     retcode = victor.loadtifpagebyindex(inputfilename, victor.vimage, 0)
                                     img = Drawing.Bitmap.FromHbitmap(victor.vimage.hBitmap)
                                     img.Save(tempjpegfilename, System.Drawing.Imaging.ImageFormat.Jpeg)
+                                    victor.freeimage(victor.vimage)
                                 Else
                                     For FrameNo = 0 To nrframes - 1
                                         retcode = victor.tiffinfopagebyindex(inputfilename, tiffinfo, FrameNo)
@@ -444,8 +446,8 @@ Partial Public Class Form1
                                     p.Width = img.Width * img.VerticalResolution / img.HorizontalResolution
                                     p.Height = img.Height
                                 End If
-                                p.Width = p.Width / img.HorizontalResolution * 72
-                                p.Height = p.Height / img.HorizontalResolution * 72
+                                p.Width = p.Width / Math.Max(img.HorizontalResolution, img.VerticalResolution) * 72
+                                p.Height = p.Height / Math.Max(img.HorizontalResolution, img.VerticalResolution) * 72
                             Else
                                 p.Width = CType(img.Width / img.HorizontalResolution * 72, Single)
                                 p.Height = CType(img.Height / img.VerticalResolution * 72, Single)
@@ -544,6 +546,8 @@ Partial Public Class Form1
                             doc.Dispose()
                             doc = Nothing
                         End If
+                        If Not fs Is Nothing Then fs.Close() : fs = Nothing
+                        If Not img Is Nothing Then img.Dispose() : img = Nothing
                         If CheckBoxErrorList.Checked = True Then
                             fs1 = New FileStream(errorlist, FileMode.Append)
                             sw = New StreamWriter(fs1)
@@ -575,13 +579,13 @@ Partial Public Class Form1
                 Else
                     intFile = filenamearray.GetUpperBound(0)
                 End If
+                If meth = "VIC" Then
+                    Try
+                        System.IO.File.Delete(tempjpegfilename)
+                    Catch ex4 As Exception
+                    End Try
+                End If
             Next
-            If meth = "VIC" Then
-                Try
-                    System.IO.File.Delete(tempjpegfilename)
-                Catch ex4 As Exception
-                End Try
-            End If
         End If
         ToolStripProgressBar1.Visible = False
         ToolStripProgressBar2.Visible = False
