@@ -69,8 +69,12 @@ Public Class PDF2ImageTests
         Answering(Sub() Click(f.ButtonSelectFile), """a.pdf"" ""b.pdf""")
         Assert.Equal("2", f.LabelNumberFiles.Text)
         f.FolderBrowserDialog1.SelectedPath = output
+        ' Stop is pressed as the first file starts, and its question answered No: the run goes on.
+        Dim pressed = False
+        AddHandler f.ToolStripStatusLabel1.TextChanged, Sub() If Not pressed AndAlso f.ToolStripStatusLabel1.Text <> "" Then pressed = True : Click(f.ButtonStop)
         Answering(Sub() Click(f.ButtonOK))
 
+        Assert.Single(Dialogs.Shown, Function(s) s = "Stop: OK to abort the process?")
         Assert.Contains("Done: Conversion completed.", Dialogs.Shown)
         Assert.Equal({"a-0001.png", "a-0002.png", "b.png"}, Names(output))
         For Each name In Names(output)
@@ -83,11 +87,11 @@ Public Class PDF2ImageTests
     End Sub
 
     <Fact>
-    Public Sub NestedFolderToBlackAndWhiteBmpKeepsTheSubfolders()
+    Public Sub NestedFolderToColourBmpKeepsTheSubfolders()
         MakePdf(Path.Combine(work, "in", "one.pdf"), 1)
         MakePdf(Path.Combine(work, "in", "sub", "deeper", "two.pdf"), 2, 300, 300)
         Dim output = Directory.CreateDirectory(Path.Combine(work, "out")).FullName
-        Dim f = NewForm("BMP", "50", compression:=0)   ' compression index 0: black and white
+        Dim f = NewForm("BMP", "50", compression:=0)   ' TIFF CCITT4 Black, left from TIFF: not for BMP
         f.CheckBoxNestedFolders.Checked = True
         f.FolderBrowserDialog1.SelectedPath = Path.Combine(work, "in")
         Answering(Sub() Click(f.ButtonSelectFolder))
@@ -98,7 +102,7 @@ Public Class PDF2ImageTests
         Dim sep = Path.DirectorySeparatorChar
         Assert.Equal({"one.bmp", $"sub{sep}deeper{sep}two_0001.bmp", $"sub{sep}deeper{sep}two_0002.bmp"}, Names(output))
         Using page As New Bitmap(Path.Combine(output, "sub", "deeper", "two_0002.bmp"))
-            Assert.Equal(PixelFormat.Format1bppIndexed, page.PixelFormat)
+            Assert.NotEqual(PixelFormat.Format1bppIndexed, page.PixelFormat)
             Assert.Equal(New Size(208, 208), page.Size)                      ' 300 pt at 50 dpi
         End Using
     End Sub

@@ -443,6 +443,7 @@ TryFN:
                                 ButtonOK.Enabled = True
                                 Exit Sub
                             Else
+                                abort = False
                                 Me.Cursor = Cursors.WaitCursor
                             End If
 
@@ -492,8 +493,10 @@ TryFN:
                                     ToolStripProgressBar1.Visible = False
                                     ToolStripProgressBar2.Visible = False
                                     ButtonOK.Enabled = True
+                                    result.Dispose()
                                     Exit Sub
                                 Else
+                                    abort = False
                                     Me.Cursor = Cursors.WaitCursor
                                 End If
                             End If
@@ -502,6 +505,8 @@ TryFN:
                                 ToolStripProgressBar2.Value = (i + 1)
                             End If
 
+                            ' The previous page's bitmap is released before the next render.
+                            If pageImage IsNot Nothing Then pageImage.Dispose()
                             If CheckBoxFitA4.Checked And Val(TextBoxFixedWidth.Text) > 1 Then
                                 Dim psize As PDFSize = result.GetPageSize(i)
                                 ' ratiox is the page width in inches divided by the target width,
@@ -511,15 +516,15 @@ TryFN:
                                 ' 1650 px = 8.25 × 200. Widths of 1 or less are ignored.
                                 Dim ratiox As Single = psize.Width / 72 / Val(TextBoxFixedWidth.Text)
 
-                                ' Compression index 0 renders black-and-white pages whatever the
-                                ' output format is, even while the combo box is disabled.
-                                If ComboBoxTIFFCompression.SelectedIndex = 0 Then
+                                ' Compression index 0 renders black-and-white pages for TIFF output
+                                ' only; other formats keep their colours.
+                                If ComboBoxTIFFCompression.SelectedIndex = 0 And outputformat = "TIFF" Then
                                     pageImage = result.GetBWPageImage(i, resolution / ratiox)
                                 Else
                                     pageImage = result.GetPageImage(i, resolution / ratiox)
                                 End If
                             Else
-                                If ComboBoxTIFFCompression.SelectedIndex = 0 Then
+                                If ComboBoxTIFFCompression.SelectedIndex = 0 And outputformat = "TIFF" Then
                                     pageImage = result.GetBWPageImage(i, resolution)
                                 Else
                                     pageImage = result.GetPageImage(i, resolution)
@@ -638,6 +643,7 @@ TryFN:
                         result.Dispose()
 
                     Catch ex As Exception
+                        If result IsNot Nothing Then result.Dispose()
 
                         ' In log mode, errors are appended to the log as date, input path and
                         ' message, and the count is shown in TextBoxErrors. The run goes on
@@ -898,6 +904,9 @@ TryFN:
 
         Catch ex As Exception
             MessageBox.Show("Error CreateVimage", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            ' The bits are released and the error goes on to the caller, which logs it and saves nothing.
+            If bmpData IsNot Nothing Then pageImage.UnlockBits(bmpData)
+            Throw
         End Try
 
     End Sub
