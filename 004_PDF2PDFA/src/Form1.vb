@@ -203,7 +203,7 @@ Public Class Form1
         Dim resultfoldertruncated As String = resultfolder
         If resultfolder <> "" Then
             Me.Cursor = Cursors.WaitCursor
-            Dim origsourcefolder As String = LabelConvertSourceFolder.Text
+            Dim origsourcefolder As String = LabelConvertSourceFolder.Text.TrimEnd("\"c)
             Me.Cursor = Cursors.WaitCursor
             ' The progress bar appears only for three or more files.
             If nrFiles > 2 Then
@@ -252,7 +252,7 @@ Public Class Form1
                     Else
                         destfile = tmpfile
                     End If
-                    destfile = resultfolder & "\" & destfile
+                    destfile = Path.Combine(resultfolder, destfile)
                     Dim pdfasave As String = ""
                     ' The real target moves to pdfasave and destfile becomes a temp path.
                     ' GetTempFileName creates an empty file to reserve the name, so that file is
@@ -477,10 +477,10 @@ Public Class Form1
     ''' from the temp file, and True otherwise.
     ''' </summary>
     Function convert2SpecialPDF(ByVal sourcefile As String, ByVal destfiletemp As String, ByVal destfile As String, ByVal meth As String) As Boolean
+        Dim pdfDoc As O2S.Components.PDF4NET.PDFDocument
+        Dim pdfile As O2S.Components.PDF4NET.PDFFile.PDFFile
         Try
-            Dim pdfDoc As O2S.Components.PDF4NET.PDFDocument
             Dim pdfdocsaveoptions As O2S.Components.PDF4NET.PDFDocumentSaveOptions
-            Dim pdfile As O2S.Components.PDF4NET.PDFFile.PDFFile
             Dim pdfimportedpage As O2S.Components.PDF4NET.PDFFile.PDFImportedPage
             Dim opintent As O2S.Components.PDF4NET.PDFOutputIntent
             Dim haveoverwritten As Boolean
@@ -575,6 +575,8 @@ Public Class Form1
             Me.Cursor = Cursors.Default
             Return True
         Catch ex As Exception
+            If pdfDoc IsNot Nothing Then pdfDoc.Dispose()
+            If pdfile IsNot Nothing Then pdfile.Dispose()
             Return False
         End Try
     End Function

@@ -143,6 +143,7 @@ Public Class FormPDFSplit
         ToolStripStatusLabel2.Text = ""
         abort = False
         ToolStripProgressBar1.Visible = False
+        ToolStripProgressBar1.Value = 0
         ToolStripProgressBar2.Visible = False
 
         Dim instructions As String = "Select the Destination Folder"
@@ -280,6 +281,7 @@ Public Class FormPDFSplit
                                     ToolStripProgressBar1.Visible = False
                                     ToolStripProgressBar2.Visible = False
                                     ButtonOK.Enabled = True
+                                    mydoc.Dispose()
                                     Return
                                 Else
                                     abort = False
@@ -309,6 +311,8 @@ Public Class FormPDFSplit
                         mydoc = Nothing
 
                     Catch ex As Exception
+                        If mydoc IsNot Nothing Then mydoc.Dispose()
+                        mydoc = Nothing
                         Cursor = Cursors.Default
                         If MessageBox.Show(ex.Message & vbNewLine & filenameA & vbNewLine & "Do you wish to continue?", "Error", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
                             abort = True
