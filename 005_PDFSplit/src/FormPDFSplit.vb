@@ -214,6 +214,7 @@ Public Class FormPDFSplit
             If filenamearray.GetUpperBound(0) > 2 Then ToolStripProgressBar1.Visible = True
 
             Dim mydoc As O2S.Components.PDF4NET.PDFFile.PDFFile
+            Dim mynewdoc As PDFDocument
             For ic As Integer = 0 To filenamearray.GetUpperBound(0)
                 If filenamearray(ic) <> "" Then
                     Try
@@ -291,7 +292,7 @@ Public Class FormPDFSplit
 
 
                             If ToolStripProgressBar2.Visible Then ToolStripProgressBar2.Value = i + 1
-                            Dim mynewdoc As New PDFDocument()
+                            mynewdoc = New PDFDocument()
                             mynewdoc.SerialNumber = "PDF4NET-SERIAL-PLACEHOLDER"
                             mynewdoc.Pages.Add(pages(i))
                             ' Passing the zero-based page index means the first page gets the
@@ -313,6 +314,8 @@ Public Class FormPDFSplit
                     Catch ex As Exception
                         If mydoc IsNot Nothing Then mydoc.Dispose()
                         mydoc = Nothing
+                        If mynewdoc IsNot Nothing Then mynewdoc.Dispose()
+                        mynewdoc = Nothing
                         Cursor = Cursors.Default
                         If MessageBox.Show(ex.Message & vbNewLine & filenameA & vbNewLine & "Do you wish to continue?", "Error", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
                             abort = True
