@@ -293,6 +293,10 @@ Public Class PDFEditBatchTests
         Dialogs.Answering(Sub() Click(f.CheckBoxEditSubfolders), {DialogResult.OK})
         Assert.Equal("3", f.LabelEditNumberFiles.Text)
         f.TextBoxAnnotationText.Text = "[ff] [p]"
+        ' A custom place, measured from the bottom, in every file.
+        f.ComboBoxAnnotationAlignmentDirect.SelectedIndex = 3
+        f.TextBoxAnnotationLeft.Text = "1"
+        f.TextBoxAnnotationTop.Text = "-1"
         Dim out As String = Path.Combine(dir, "out")
         Dialogs.Answering(Sub() Click(f.ButtonEditOK), {DialogResult.Yes}, Choose(f.FolderBrowserDialog1, out))
         Assert.Contains("a.pdf 1", PageText(Path.Combine(out, "a.pdf"), 1))

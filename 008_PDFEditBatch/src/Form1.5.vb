@@ -145,6 +145,9 @@ Partial Public Class Form1
                         annotation_alignment = 2
                         flag_bottom_right = True
                     Else
+                        ' The entered position is read again for each page, as the redaction's is.
+                        annotation_left = Val(TextBoxAnnotationLeft.Text) * 72 / cm
+                        annotation_top = Val(TextBoxAnnotationTop.Text) * 72 / cm
                         ' A negative custom position snaps to the right or bottom margin rather
                         ' than being measured back from it.
                         If annotation_left < 0 Then
