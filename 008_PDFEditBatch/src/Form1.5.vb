@@ -266,6 +266,9 @@ Partial Public Class Form1
                         ' characters.
                         barcode_string = barcode_string.Trim
 
+                        ' The entered position is read again for each page, as the annotation's and the redaction's are.
+                        barcode_left = Val(TextBoxBarcodeLeft.Text) * 72 / cm
+                        barcode_top = Val(TextBoxBarcodeTop.Text) * 72 / cm
                         barcode_left = barcode_left + page_left
                         barcode_top = barcode_top + page_top
                         ' The symbology index follows the order of the cases below, 0 to 16. Any
@@ -379,9 +382,6 @@ Partial Public Class Form1
                                 Application.DoEvents()
                                 page.Canvas.DrawBarcode(postnet, barcode_left, barcode_top)
                         End Select
-                        ' The origin is taken off again, so the next page starts from the position entered.
-                        barcode_left = barcode_left - page_left
-                        barcode_top = barcode_top - page_top
                     Catch ex As Exception
                         ' Data a symbology cannot encode throws here. The whole run aborts and the
                         ' partly written destination is closed.
