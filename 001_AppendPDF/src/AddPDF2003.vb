@@ -19,9 +19,7 @@ Public Class FormViewer
             ' escaping the resize event.
             AxAcroPDF1.Width = Me.Width - 8
         Catch ex As Exception
-            Dim messag As String
-            messag = "Error. Make sure you have the latest version of the Adobe Reader (free version) installed."
-            MessageBox.Show(messag, "View PDF File", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show("Error. Make sure you have the latest version of the Adobe Reader (free version) installed.", "View PDF File", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 End Class

@@ -17,7 +17,7 @@ Public Class FormHelp
 		Me.InitializeComponent
 	End Sub
 
-	Private Sub Form3_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+	Private Sub FormHelp_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
 		Dim AppName As String = "PDF Append and Pagination"
 		Dim rtfText As String

@@ -211,7 +211,7 @@ Public Class FormPages
         End Try
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonView.Click
+    Private Sub ButtonView_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonView.Click
         'display selected page item
         Try
             If ListBox2.SelectedItems.Count > 1 Then
