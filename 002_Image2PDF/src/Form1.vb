@@ -246,7 +246,6 @@ Partial Public Class Form1
         If destfolder <> "" Then
             Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
             origfolder = LabelConvertSourceFolder.Text
-            Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
             If nrFiles > 2 Then
                 ToolStripProgressBar1.Maximum = nrFiles + 1
                 ToolStripProgressBar1.Visible = True
@@ -291,7 +290,7 @@ Partial Public Class Form1
                         End If
                     End If
                     If pdffilename = "" Then
-                        newfile = Path.GetFileName(Path.GetFileName(inputfilename))
+                        newfile = Path.GetFileName(inputfilename)
                         newfile = Path.ChangeExtension(newfile, ".pdf")
                     Else
                         newfile = pdffilename
@@ -603,9 +602,7 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub CheckBoxConvertSubfolders_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBoxConvertSubfolders.CheckedChanged
         If LabelConvertNumberFiles.Text <> "0" Then
-            If LabelConvertNumberFiles.Text <> "0" Then
-                MessageBox.Show("Please select the Files again.", "Nested Subfolders", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-            End If
+            MessageBox.Show("Please select the Files again.", "Nested Subfolders", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End If
     End Sub
 
@@ -616,7 +613,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' Only raises the flag. The conversion loop polls it once per file.
     ''' </summary>
-    Private Sub ButtonConvert_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonConvertStop.Click
+    Private Sub ButtonConvertStop_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonConvertStop.Click
         abort = True
     End Sub
 
