@@ -204,7 +204,6 @@ Public Class Form1
         If resultfolder <> "" Then
             Me.Cursor = Cursors.WaitCursor
             Dim origsourcefolder As String = LabelConvertSourceFolder.Text.TrimEnd("\"c)
-            Me.Cursor = Cursors.WaitCursor
             ' The progress bar appears only for three or more files.
             If nrFiles > 2 Then
                 ToolStripProgressBar1.Maximum = nrFiles + 1
@@ -247,7 +246,7 @@ Public Class Form1
                     If tmpfile = "" Then
                         ' Keeps the source name with a .pdf extension, so "scan.PDF" becomes
                         ' "scan.pdf".
-                        destfile = Path.GetFileName(Path.GetFileName(inputfilename))
+                        destfile = Path.GetFileName(inputfilename)
                         destfile = System.IO.Path.ChangeExtension(destfile, ".pdf")
                     Else
                         destfile = tmpfile
@@ -294,7 +293,6 @@ Public Class Form1
                         If ComboBoxPDFType.SelectedIndex > 0 Then
                             Dim success As Boolean = False
                             Dim errorlog As String
-                            success = False
                             If ComboBoxPDFType.SelectedIndex = 1 Then   'Fast Web View first
                                 success = convert2SpecialPDF(inputfilename, destfile, pdfasave, "WEB")
                                 errorlog = "Error converting to Fast Web View"
@@ -379,9 +377,7 @@ Public Class Form1
         ' The list was gathered under the old setting and is not rebuilt here, so the user is
         ' asked to select the files again.
         If LabelConvertNumberFiles.Text <> "0" Then
-            If LabelConvertNumberFiles.Text <> "0" Then
-                MessageBox.Show("Please select the Files again.", "Nested Subfolders", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            End If
+            MessageBox.Show("Please select the Files again.", "Nested Subfolders", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End If
     End Sub
 
@@ -392,7 +388,7 @@ Public Class Form1
     ''' <summary>
     ''' Only raises the flag. The conversion loop reads it between files.
     ''' </summary>
-    Private Sub ButtonConvert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonConvertStop.Click
+    Private Sub ButtonConvertStop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonConvertStop.Click
         abort = True
     End Sub
     ''' <summary>
@@ -404,18 +400,15 @@ Public Class Form1
     Public Sub getfiles(ByVal dir As String, ByVal filter As String, ByVal meth As Integer)
         Try
             If meth = 0 Then    'just this folder
-                Dim filen As String
                 Dim file As String
                 For Each file In System.IO.Directory.GetFiles(dir, filter)
-                    filen = file
-                    filenamearray(nrFiles) = filen
+                    filenamearray(nrFiles) = file
                     nrFiles = nrFiles + 1
                 Next file
                 nrFolders = 1
             ElseIf meth = 1 Then    'nested subfolders
                 Dim filen As String
                 Dim file As String
-                Dim newdirectory As String
                 Dim subfold As String
                 For Each file In System.IO.Directory.GetFiles(dir, filter)
                     filen = file
@@ -423,8 +416,7 @@ Public Class Form1
                     nrFiles = nrFiles + 1
                 Next file
                 For Each subfold In System.IO.Directory.GetDirectories(dir)
-                    newdirectory = subfold
-                    getfiles(newdirectory, filter, meth)
+                    getfiles(subfold, filter, meth)
                     nrFolders = nrFolders + 1
                 Next subfold
             End If
@@ -463,10 +455,10 @@ Public Class Form1
     ''' </summary>
     Private Sub ButtonErrorLog_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonErrorLog.Click
         Try
-            Dim fsinp As New Process
-            fsinp.StartInfo.FileName = "xdg-open"
-            fsinp.StartInfo.Arguments = """" & Path.GetFullPath(errorlist) & """"
-            fsinp.Start()
+            Dim p As New Process
+            p.StartInfo.FileName = "xdg-open"
+            p.StartInfo.Arguments = """" & Path.GetFullPath(errorlist) & """"
+            p.Start()
         Catch ex As Exception
 
         End Try
@@ -523,7 +515,7 @@ Public Class Form1
                 pdfDoc.OutputIntents = New O2S.Components.PDF4NET.PDFOutputIntentCollection
                 pdfDoc.OutputIntents.Add(opintent)
                 pdfDoc.Metadata = New O2S.Components.PDF4NET.PDFXMPMetadata()
-                pdfdocsaveoptions.SaveFormat = 1   'PDF/A
+                pdfdocsaveoptions.SaveFormat = O2S.Components.PDF4NET.PDFDocumentSaveFormat.PDFA
             End If
             If meth = "WEB" Then
                 pdfdocsaveoptions.FastWebView = True
