@@ -11,7 +11,7 @@ Public Class FormPDFSplit
     Dim nrFolders As Integer
     Dim origFolder As String
     Dim abort As Boolean = False
-    Dim inputfilename As String
+    Dim sourcefolder As String
     Dim pageImage As Drawing.Bitmap
     Dim applicationname As String
     Dim demoversion As Boolean
@@ -207,7 +207,7 @@ Public Class FormPDFSplit
 
         If destinationfolder <> "" Then
             ' Keeps the source folder for the prefix swap used when mirroring subfolders.
-            inputfilename = LabelSourceFolder.Text
+            sourcefolder = LabelSourceFolder.Text
             ButtonOK.Enabled = False
             ButtonStop.Enabled = True
             ButtonStop.BackColor = Color.FromArgb(255, 128, 128)
@@ -245,9 +245,9 @@ Public Class FormPDFSplit
                         If CheckBoxNestedFolders.Checked Then
 
                             ' Mirrors the source tree by swapping the source-folder prefix for the
-                            ' chosen destination. inputfilename must already hold the source
+                            ' chosen destination. sourcefolder must already hold the source
                             ' folder, which is set just before the loop.
-                            destinationfolder = Replace(Path.GetDirectoryName(filenameA), inputfilename, inoutfolder)
+                            destinationfolder = Replace(Path.GetDirectoryName(filenameA), sourcefolder, inoutfolder)
                             If Not Directory.Exists(destinationfolder) Then Directory.CreateDirectory(destinationfolder)
                         End If
 
@@ -464,7 +464,7 @@ Public Class FormPDFSplit
     End Sub
 
     Private Sub TextBoxStartingNumber_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBoxStartingNumber.KeyPress
-        If Not (IsNumeric(e.KeyChar) Or Asc(e.KeyChar) = 8) Then
+        If Not (IsNumeric(e.KeyChar) Or Asc(e.KeyChar) = Keys.Back) Then
             e.Handled = True
         End If
 
@@ -497,8 +497,8 @@ Public Class FormPDFSplit
     End Sub
 
     Private Sub ButtonHelp_Click(sender As Object, e As EventArgs) Handles ButtonHelp.Click
-        Dim helptext As New FormHelp
-        helptext.ShowDialog()
+        Dim helpform As New FormHelp
+        helpform.ShowDialog()
     End Sub
 
 
