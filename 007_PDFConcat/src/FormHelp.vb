@@ -10,7 +10,7 @@ Public Class FormHelp
         'Add any initialization after the InitializeComponent() call
     End Sub
 
-    Private Sub Form3_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FormHelp_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim ltitle As String
         Dim ltext As String
         Dim lpath As String
