@@ -624,7 +624,7 @@ Partial Public Class Form1
     ''' entries already added are kept.
     ''' </summary>
     Public Sub getfiles(ByVal dir As String, ByVal filter As String, ByVal meth As Integer)
-        Dim fName, dirName, target As String
+        Dim fName, dirName As String
         Try
             If meth = 0 Then
                 For Each fName In Directory.GetFiles(dir, filter)
@@ -638,8 +638,7 @@ Partial Public Class Form1
                     nrFiles = nrFiles + 1
                 Next
                 For Each dirName In Directory.GetDirectories(dir)
-                    target = dirName
-                    getfiles(target, filter, meth)
+                    getfiles(dirName, filter, meth)
                     nrFolders = nrFolders + 1
                 Next
             End If
