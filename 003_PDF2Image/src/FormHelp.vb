@@ -2,7 +2,7 @@
 
 Public Class FormHelp
 
-    Private Sub Form3_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FormHelp_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim Projname As String = "PDF2Image"
         Dim StPath As String = Application.StartupPath
         Dim strText As String
