@@ -1,4 +1,4 @@
-' Help window of PDF2Image, in the form of PDFSplit's FormHelp: the program's steps as RTF.
+' Help window of PDF2Image: the program's steps as RTF.
 
 Public Class FormHelp
 
