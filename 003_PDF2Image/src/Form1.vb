@@ -228,7 +228,7 @@ Public Class Form1
         Dim lastfolder As String
         Dim k2 As Integer
         Dim seperatorselection As Integer
-        Dim city As Integer
+        Dim compressioncode As Integer
         Dim tmppfd As String
 
 
@@ -559,23 +559,23 @@ TryFN:
                                     tmplow = Path.ChangeExtension(tmplow, ".tif")
                                 End If
 
-                                ' The value of city depends on the compression choice and, for
+                                ' The value of compressioncode depends on the compression choice and, for
                                 ' index 0, on the rendered pixel format. It is passed to
                                 ' savetifpage unchanged.
                                 Select Case ComboBoxTIFFCompression.SelectedIndex
                                     Case 0   ' TIFF CCITT4 Black
                                         If pageImage.PixelFormat = Drawing.Imaging.PixelFormat.Format1bppIndexed Then
-                                            city = 84
+                                            compressioncode = 84
                                         Else
-                                            city = 81
+                                            compressioncode = 81
                                         End If
                                         createvimage()
                                     Case 1   ' LZW
                                         createvimage()
-                                        city = 81
+                                        compressioncode = 81
                                     Case 2   'JPEG
                                         createvimage()
-                                        city = 86
+                                        compressioncode = 86
                                 End Select
 
                                 Application.DoEvents()
@@ -594,15 +594,15 @@ TryFN:
                                     End If
 
                                     If result.PageCount = 1 Then
-                                        ok = victor.savetifpage(tmppfd, victor.vimage, city, -1)
+                                        ok = victor.savetifpage(tmppfd, victor.vimage, compressioncode, -1)
                                     Else
-                                        ok = victor.savetifpage(tmppfd, victor.vimage, city, 0)
+                                        ok = victor.savetifpage(tmppfd, victor.vimage, compressioncode, 0)
                                     End If
                                 Else
                                     If result.PageCount = 1 Then
-                                        ok = victor.savetifpage(tmplow, victor.vimage, city, -1)
+                                        ok = victor.savetifpage(tmplow, victor.vimage, compressioncode, -1)
                                     Else
-                                        ok = victor.savetifpage(tmplow, victor.vimage, city, 0)
+                                        ok = victor.savetifpage(tmplow, victor.vimage, compressioncode, 0)
                                     End If
                                 End If
                             Else
