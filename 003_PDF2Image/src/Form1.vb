@@ -218,14 +218,14 @@ Public Class Form1
         Dim i As Integer
 
         Dim newfilename As String
-        Dim stem As String
+        Dim destfolder As String
         Dim outputformat As String
         Dim serial As String
         Dim seperator As String
         Dim result As O2S.Components.PDFRender4NET.PDFFile
         Dim resolution As Integer
-        Dim sourcefolder As String
-        Dim lastfolder As String
+        Dim destroot As String
+        Dim sourceroot As String
         Dim k2 As Integer
         Dim seperatorselection As Integer
         Dim compressioncode As Integer
@@ -289,7 +289,7 @@ Public Class Form1
             If FolderBrowserDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then
                 Exit Sub
             End If
-            stem = FolderBrowserDialog1.SelectedPath
+            destfolder = FolderBrowserDialog1.SelectedPath
             outputformat = ComboBoxGraphicsFormat.SelectedItem
             If outputformat = anyformat Then
                 outputformat = "TIFF"
@@ -350,7 +350,7 @@ TryFN:
                         End If
                     End If
 
-                    stem = Path.GetDirectoryName(tmpfile)
+                    destfolder = Path.GetDirectoryName(tmpfile)
                     ' A non-empty newfilename marks single-file mode. The typed name and extension
                     ' are then kept as they are, because the ChangeExtension calls below are
                     ' skipped.
@@ -395,15 +395,15 @@ TryFN:
                 seperator = "_"
         End Select
 
-        ' Keeps the destination root, because stem is rebuilt for each file when nested folders
+        ' Keeps the destination root, because destfolder is rebuilt for each file when nested folders
         ' are on.
-        sourcefolder = stem
+        destroot = destfolder
 
         Application.DoEvents()
 
-        If stem <> "" Then
+        If destfolder <> "" Then
 
-            lastfolder = LabelSourceFolder.Text
+            sourceroot = LabelSourceFolder.Text
 
             ButtonOK.Enabled = False
             ButtonStop.Enabled = True
@@ -453,10 +453,10 @@ TryFN:
                         If CheckBoxNestedFolders.Checked Then
                             ' Moves the file's folder from under the source root to under the
                             ' destination root. For example, with source C:\in, destination D:\out
-                            ' and file C:\in\a\b.pdf, stem becomes D:\out\a.
-                            stem = Replace(Path.GetDirectoryName(inputfilen), lastfolder, sourcefolder)
-                            If Not Directory.Exists(stem) Then
-                                Directory.CreateDirectory(stem)
+                            ' and file C:\in\a\b.pdf, destfolder becomes D:\out\a.
+                            destfolder = Replace(Path.GetDirectoryName(inputfilen), sourceroot, destroot)
+                            If Not Directory.Exists(destfolder) Then
+                                Directory.CreateDirectory(destfolder)
                             End If
                         End If
 
@@ -465,7 +465,7 @@ TryFN:
                         Else
                             tmplow = newfilename
                         End If
-                        tmplow = stem & Path.DirectorySeparatorChar & tmplow
+                        tmplow = destfolder & Path.DirectorySeparatorChar & tmplow
 
                         result = PDFFile.Open(inputfilen)
                         result.SerialNumber = "YOUR-PDFRENDER4NET-SERIAL-NUMBER"
