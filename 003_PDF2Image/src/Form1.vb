@@ -156,7 +156,6 @@ Public Class Form1
 
     Private Sub ButtonSelectFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSelectFile.Click
         ' select file in source folder
-        Dim filename As String
         Me.OpenFileDialog1.Filter = "PDF Files (*.pdf)|*.pdf|All Files (*.*)|*.*"
         Me.OpenFileDialog1.FilterIndex = 1
         Me.OpenFileDialog1.Multiselect = True
@@ -179,8 +178,7 @@ Public Class Form1
             Dim arr() As String = OpenFileDialog1.FileNames
             Dim j As Integer
             For j = 0 To arr.GetUpperBound(0)
-                filename = arr(j)
-                filenamearray(j) = filename
+                filenamearray(j) = arr(j)
             Next j
 
             nrFiles = arr.GetUpperBound(0) + 1
@@ -226,8 +224,6 @@ Public Class Form1
         Dim resolution As Integer
         Dim destroot As String
         Dim sourceroot As String
-        Dim k2 As Integer
-        Dim seperatorselection As Integer
         Dim compressioncode As Integer
         Dim tmppfd As String
 
@@ -378,9 +374,7 @@ TryFN:
             serial = "00001"
         End If
 
-        seperatorselection = ComboBoxSeparator.SelectedIndex
-
-        Select Case seperatorselection
+        Select Case ComboBoxSeparator.SelectedIndex
             Case 0
                 seperator = ""
             Case 1
@@ -579,11 +573,10 @@ TryFN:
                                 End Select
 
                                 Application.DoEvents()
-                                k2 = resolution
 
                                 ' The chosen dpi is written to the TIFF as both the x and the y
                                 ' resolution.
-                                victor.tiffsetxyresolution(k2, k2, 2)
+                                victor.tiffsetxyresolution(resolution, resolution, 2)
                                 ' Without serialization, every page of a file goes to the same
                                 ' tmplow path, one savetifpage call per page.
                                 If CheckBoxSerialize.Checked Then
@@ -651,9 +644,7 @@ TryFN:
                         If CheckBoxErrorList.Checked Then
                             Dim fs As IO.FileStream = New IO.FileStream(errorlist, IO.FileMode.Append)
                             Dim sw As New IO.StreamWriter(CType(fs, IO.Stream))
-                            Dim pos As String
-                            pos = Format(Now, "yyyy-MM-dd") & " PDF2IMG " & inputfilen & "  " & ex.Message
-                            sw.WriteLine(pos)
+                            sw.WriteLine(Format(Now, "yyyy-MM-dd") & " PDF2IMG " & inputfilen & "  " & ex.Message)
                             sw.Close()
                             fs.Close()
                             TextBoxErrors.Text = Val(TextBoxErrors.Text) + 1
@@ -788,7 +779,6 @@ TryFN:
     ''' </summary>
     Public Sub getfiles(ByVal dir As String, ByVal filter As String, ByVal meth As Integer)
         Dim strFile As String
-        Dim subdir As String
         Dim strSubdir As String
         Try
 
@@ -805,8 +795,7 @@ TryFN:
                 Next
 
                 For Each strSubdir In Directory.GetDirectories(dir)
-                    subdir = strSubdir
-                    getfiles(subdir, filter, meth)
+                    getfiles(strSubdir, filter, meth)
                     nrFolders = nrFolders + 1
                 Next
             End If
@@ -830,7 +819,6 @@ TryFN:
         Dim width As Integer
         Dim widthbytes As Integer
         Dim k3 As IntPtr
-        Dim myptr As IntPtr
         Dim iptr As IntPtr
         Dim rect As Rectangle
         Dim height As Integer
@@ -849,8 +837,7 @@ TryFN:
 
             If pageImage.PixelFormat = PixelFormat.Format1bppIndexed Then
                 bmpData = pageImage.LockBits(rect, ImageLockMode.ReadOnly, PixelFormat.Format1bppIndexed)
-                myptr = bmpData.Scan0
-                iptr = myptr
+                iptr = bmpData.Scan0
                 If victor.vimage.buffwidth Then
                     victor.freeimage(victor.vimage)
                 End If
@@ -867,8 +854,7 @@ TryFN:
                 Next
             ElseIf pageImage.PixelFormat = PixelFormat.Format8bppIndexed Then
                 bmpData = pageImage.LockBits(rect, ImageLockMode.ReadOnly, PixelFormat.Format8bppIndexed)
-                myptr = bmpData.Scan0
-                iptr = myptr
+                iptr = bmpData.Scan0
                 If victor.vimage.buffwidth Then
                     victor.freeimage(victor.vimage)
                 End If
@@ -882,8 +868,7 @@ TryFN:
                 Next
             Else
                 bmpData = pageImage.LockBits(rect, ImageLockMode.ReadOnly, PixelFormat.Format24bppRgb)
-                myptr = bmpData.Scan0
-                iptr = myptr
+                iptr = bmpData.Scan0
                 If victor.vimage.buffwidth Then
                     victor.freeimage(victor.vimage)
                 End If
@@ -925,7 +910,6 @@ TryFN:
         Dim k2 As Integer
         Dim tmbytes As Integer
         Dim srcrow As Integer
-        Dim biCompression As Integer
 
         width = pageImage.Width
         height = pageImage.Height
@@ -962,8 +946,7 @@ TryFN:
             victor.freeimage(victor.vimage)
         End If
         k = victor.allocimage(victor.vimage, width, height, 1)
-        biCompression = 1
-        k = victor.convert8bitto1bit(biCompression, victor.vimage3, victor.vimage)
+        k = victor.convert8bitto1bit(1, victor.vimage3, victor.vimage)
 
         If victor.vimage3.buffwidth Then
             victor.freeimage(victor.vimage3)
