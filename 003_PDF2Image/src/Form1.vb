@@ -401,7 +401,7 @@ TryFN:
 
             ButtonOK.Enabled = False
             ButtonStop.Enabled = True
-            ButtonStop.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer), CType(CType(128, Byte), Integer))
+            ButtonStop.BackColor = Color.FromArgb(255, 128, 128)
             ' After a folder selection the array is trimmed, so this means more than three files.
             ' After a file selection the array keeps all its slots.
             If filenamearray.GetUpperBound(0) > 2 Then
@@ -643,7 +643,7 @@ TryFN:
                         ' without asking.
                         If CheckBoxErrorList.Checked Then
                             Dim fs As IO.FileStream = New IO.FileStream(errorlist, IO.FileMode.Append)
-                            Dim sw As New IO.StreamWriter(CType(fs, IO.Stream))
+                            Dim sw As New IO.StreamWriter(fs)
                             sw.WriteLine(Format(Now, "yyyy-MM-dd") & " PDF2IMG " & inputfilen & "  " & ex.Message)
                             sw.Close()
                             fs.Close()
