@@ -818,13 +818,13 @@ TryFN:
         Dim bmpData As BitmapData
         Dim width As Integer
         Dim widthbytes As Integer
-        Dim k3 As IntPtr
+        Dim dstptr As IntPtr
         Dim iptr As IntPtr
         Dim rect As Rectangle
         Dim height As Integer
         Dim k As Integer
         Dim k2 As Integer
-        Dim tmbytes As Integer
+        Dim dstrow As Integer
         Dim srcrow As Integer
 
         width = pageImage.Width
@@ -843,14 +843,14 @@ TryFN:
                 End If
                 k = victor.allocimage(victor.vimage, width, height, 1)
                 widthbytes = bmpData.Stride
-                k3 = victor.vimage.ibuff
+                dstptr = victor.vimage.ibuff
                 ' Rows are written bottom-up: source row k2 goes to destination row height-k2-1.
                 ' The two buffers can have different row sizes, so offsets use Stride on the
                 ' source side and buffwidth on the destination side.
                 For k2 = 0 To height - 1
                     srcrow = k2 * widthbytes
-                    tmbytes = (height - k2 - 1) * victor.vimage.buffwidth
-                    victor.CopyData(k3 + tmbytes, iptr + srcrow, (width + 7) \ 8)
+                    dstrow = (height - k2 - 1) * victor.vimage.buffwidth
+                    victor.CopyData(dstptr + dstrow, iptr + srcrow, (width + 7) \ 8)
                 Next
             ElseIf pageImage.PixelFormat = PixelFormat.Format8bppIndexed Then
                 bmpData = pageImage.LockBits(rect, ImageLockMode.ReadOnly, PixelFormat.Format8bppIndexed)
@@ -860,11 +860,11 @@ TryFN:
                 End If
                 k = victor.allocimage(victor.vimage, width, height, 8)
                 widthbytes = bmpData.Stride
-                k3 = victor.vimage.ibuff
+                dstptr = victor.vimage.ibuff
                 For k2 = 0 To height - 1
                     srcrow = k2 * widthbytes
-                    tmbytes = (height - k2 - 1) * victor.vimage.buffwidth
-                    victor.CopyData(k3 + tmbytes, iptr + srcrow, width)
+                    dstrow = (height - k2 - 1) * victor.vimage.buffwidth
+                    victor.CopyData(dstptr + dstrow, iptr + srcrow, width)
                 Next
             Else
                 bmpData = pageImage.LockBits(rect, ImageLockMode.ReadOnly, PixelFormat.Format24bppRgb)
@@ -875,11 +875,11 @@ TryFN:
                 k = victor.allocimage(victor.vimage, width, height, 24)
 
                 widthbytes = bmpData.Stride
-                k3 = victor.vimage.ibuff
+                dstptr = victor.vimage.ibuff
                 For k2 = 0 To height - 1
                     srcrow = k2 * widthbytes
-                    tmbytes = (height - k2 - 1) * victor.vimage.buffwidth
-                    victor.CopyData(k3 + tmbytes, iptr + srcrow, width * 3)
+                    dstrow = (height - k2 - 1) * victor.vimage.buffwidth
+                    victor.CopyData(dstptr + dstrow, iptr + srcrow, width * 3)
                 Next
             End If
 
@@ -901,14 +901,14 @@ TryFN:
         Dim bmpData As BitmapData
         Dim width As Integer
         Dim widthbytes As Integer
-        Dim k3 As IntPtr
+        Dim dstptr As IntPtr
         Dim myptr As IntPtr
         Dim iptr As IntPtr
         Dim rect As Rectangle
         Dim height As Integer
         Dim k As Integer
         Dim k2 As Integer
-        Dim tmbytes As Integer
+        Dim dstrow As Integer
         Dim srcrow As Integer
 
         width = pageImage.Width
@@ -925,11 +925,11 @@ TryFN:
         End If
         k = victor.allocimage(victor.vimage2, width, height, 24)
         widthbytes = bmpData.Stride
-        k3 = victor.vimage2.ibuff
+        dstptr = victor.vimage2.ibuff
         For k2 = 0 To height - 1
             srcrow = k2 * widthbytes
-            tmbytes = (height - k2 - 1) * victor.vimage2.buffwidth
-            victor.CopyData(k3 + tmbytes, iptr + srcrow, width * 3)
+            dstrow = (height - k2 - 1) * victor.vimage2.buffwidth
+            victor.CopyData(dstptr + dstrow, iptr + srcrow, width * 3)
         Next
         pageImage.UnlockBits(bmpData)
         pageImage.Dispose()
