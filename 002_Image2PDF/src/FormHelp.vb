@@ -1,4 +1,4 @@
-' Help window of Image2PDF, in the form of PDFSplit's FormHelp: the program's steps as RTF.
+' Help window of Image2PDF: the program's steps as RTF.
 
 Public Class FormHelp
 
