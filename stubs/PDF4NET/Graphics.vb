@@ -107,7 +107,7 @@ Namespace Graphics
 
     End Namespace
 
-    ' In this namespace (not Graphics.Text) because 008's Form1.5.vb names it with the
+    ' In this namespace (not Graphics.Text) because 008's Form1.SaveFile.vb names it with the
     ' Graphics imports only.
     Public Enum PDFTextAlign
         TopLeft
