@@ -393,9 +393,7 @@ Partial Public Class Form1
     Function Placeholder(ByVal txt As String, ByVal destfile As String, ByVal nrpages As Integer, ByVal p As Integer) As String
         Dim x As Integer
         Dim tempstring As String
-        Dim origtext As String
         Dim nr As Long
-        origtext = txt
 
         If txt.IndexOf("[", 0) = -1 Then Return txt
         x = txt.ToLower.IndexOf("[p]", 0)
@@ -413,12 +411,10 @@ Partial Public Class Form1
             txt = oldl & nrpages & oldr
         End If
         x = txt.ToLower.IndexOf("[d]", 0)
-        Dim d As String
         If x > -1 Then
             oldl = txt.Substring(0, x - 0)
             oldr = txt.Substring(x + 3)
-            d = Now.ToString("d")
-            txt = oldl & d & oldr
+            txt = oldl & Now.ToString("d") & oldr
         End If
         x = txt.ToLower.IndexOf("[di]", 0)
         Dim di As String
@@ -438,13 +434,11 @@ Partial Public Class Form1
             baseName = System.IO.Path.GetFileNameWithoutExtension(destfile)
             fname = System.IO.Path.GetFileName(destfile)
             fullname = destfile
-            Dim txt2 As String
 
-            txt2 = txt.Substring(x)
             ' The token is found case-insensitively, but this check is case-sensitive. An
             ' upper-case "[F" at or after the first match upper-cases all three name forms; "[f]"
             ' keeps the file name's case.
-            If txt2.IndexOf("[F", 0) > -1 Then
+            If txt.Substring(x).IndexOf("[F", 0) > -1 Then
                 fname = fname.ToUpper
                 baseName = baseName.ToUpper
                 fullname = fullname.ToUpper
@@ -508,16 +502,11 @@ Partial Public Class Form1
     End Function
 
     Private Sub Label44_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label44.Click
-        Dim message As String
-        message = "The text string supports the current date '" & "[d]" & "' placeholder.  For example '" & "Paid [d]" & "' will stamp '" & "Paid 12/31/09" & "'."
-        MessageBox.Show(message, "Stamp", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        MessageBox.Show("The text string supports the current date '" & "[d]" & "' placeholder.  For example '" & "Paid [d]" & "' will stamp '" & "Paid 12/31/09" & "'.", "Stamp", MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
     Private Sub LabelHelp9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LabelHelp9.Click
-        Dim message As String
-        message = "The text string supports the auto-numbering '" & "[+0001]" & "' placeholder.  For example " & " [+0001]' will stamp incrementing numberts starting with 0001."
-
-        MessageBox.Show(message, "Barcode", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        MessageBox.Show("The text string supports the auto-numbering '" & "[+0001]" & "' placeholder.  For example " & " [+0001]' will stamp incrementing numberts starting with 0001.", "Barcode", MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
     ''' <summary>
@@ -527,7 +516,6 @@ Partial Public Class Form1
         Dim fspecial As New FormSpecialCharacter
         Dim x As Integer
 
-        fspecial = New FormSpecialCharacter
         fspecial.ListBoxChars.Items.Add(Chr(128))
         fspecial.ListBoxChars.Items.Add(Chr(131))
         fspecial.ListBoxChars.Items.Add(Chr(134))

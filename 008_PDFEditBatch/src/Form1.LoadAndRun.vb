@@ -186,12 +186,9 @@ Partial Public Class Form1
             System.IO.Directory.CreateDirectory(tempfolder)
         End If
 
-        Dim ri As System.Globalization.RegionInfo
-        ri = System.Globalization.RegionInfo.CurrentRegion
-
         ' Entered lengths are multiplied by 72 and divided by cm to get points. In metric regions,
         ' 2 cm becomes 2 * 72 / 2.54, about 56.7 points; elsewhere 1 inch becomes 72 points.
-        If ri.IsMetric Then
+        If System.Globalization.RegionInfo.CurrentRegion.IsMetric Then
             LabelAnnotationLeft.Text = "Left (cm)"
             LabelAnnotationTop.Text = "Top (cm)"
             LabelStampLeft.Text = "Left (cm)"
@@ -573,14 +570,9 @@ Partial Public Class Form1
         '--------------------
 
         If testrun = True Then
-            Dim t As Date
-            Dim s As String
-
-            t = Now
             ' The name combines the whole-day OLE date with the current tick count, so each test
             ' run writes a new file.
-            s = CLng(t.ToOADate()) & CStr(DateTime.Now.Ticks)
-            destfilefile = System.IO.Path.Combine(tempfolder, s & ".pdf")
+            destfilefile = System.IO.Path.Combine(tempfolder, CLng(Now.ToOADate()) & CStr(DateTime.Now.Ticks) & ".pdf")
         Else
             If Val(LabelEditNumberFiles.Text) > 1 Then
                 FolderBrowserDialog1.ShowNewFolderButton = True
@@ -606,10 +598,8 @@ Partial Public Class Form1
                 SaveFileDialog1.Filter = "PDF Files (*.pdf)|*.pdf|All Files (*.*)|*.*"
                 SaveFileDialog1.AddExtension = True
                 SaveFileDialog1.FilterIndex = 1
-                Dim filename As String
                 If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                    filename = SaveFileDialog1.FileName
-                    destfilefile = filename
+                    destfilefile = SaveFileDialog1.FileName
                 Else
                     ButtonEditOK.Enabled = True
                     Exit Sub
@@ -733,16 +723,13 @@ Partial Public Class Form1
     Private Sub ButtonEditSelected_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonEditSelected.Click
         Dim filenamearray2() As String
         Dim l As Integer
-        Dim iresult As Integer
 
         OpenFileDialog1.Filter = "PDF Files (*.pdf)|*.pdf|All Files (*.*)|*.*"
         OpenFileDialog1.FilterIndex = 1
         OpenFileDialog1.Multiselect = True
         OpenFileDialog1.Title = "Select PDF Files.  Select one or more."
 
-        iresult = OpenFileDialog1.ShowDialog()
-
-        If iresult = Windows.Forms.DialogResult.OK Then
+        If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
             Application.DoEvents()
 
