@@ -641,7 +641,7 @@ Partial Public Class Form1
 
     Private Sub TextBoxOtherNumberPages_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
         ' Accepts digits and backspace (character code 8) only; every other key is discarded.
-        If Not IsNumeric(e.KeyChar) And Asc(e.KeyChar) <> 8 Then e.Handled = True
+        If Not IsNumeric(e.KeyChar) And Asc(e.KeyChar) <> Keys.Back Then e.Handled = True
     End Sub
 
     ''' <summary>

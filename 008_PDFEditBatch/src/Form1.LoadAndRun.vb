@@ -504,7 +504,7 @@ Partial Public Class Form1
             Dim sourcetext As String
 
             sourcetext = Me.TextBoxAnnotationText.Text
-            annotation_text = sourcetext.Replace(vbCrLf, vbLf).Split(Chr(10))
+            annotation_text = sourcetext.Replace(vbCrLf, vbLf).Split(ControlChars.Lf)
             '-------------------------------------
             ' size of annotation
             '-------------------------------------
@@ -630,13 +630,9 @@ Partial Public Class Form1
                 If abort = True Then
                     Me.Cursor = Cursors.Default
 
-                    Dim response As MsgBoxResult
-                    response = MessageBox.Show("OK to abort the process?", "Stop", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-
-                    ' MessageBox.Show returns a DialogResult, whose Yes value is 6, the same as
-                    ' MsgBoxResult.Yes. If the user answers No, abort stays True, so the question
+                    ' If the user answers No, abort stays True, so the question
                     ' is asked again before the next file.
-                    If response = MsgBoxResult.Yes Then
+                    If MessageBox.Show("OK to abort the process?", "Stop", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                         ButtonEditStop.Enabled = False
                         ButtonEditOK.Enabled = True
                         ToolStripProgressBar1.Visible = False
