@@ -290,7 +290,6 @@ Partial Public Class Form1
 
         Dim g As Graphics
         Dim rem_gr As System.Drawing.Graphics
-        Dim origfile As String
         Dim destfilefile, destfolder, destrootfolder As String
 
         Dim nr_files As Integer
@@ -529,8 +528,7 @@ Partial Public Class Form1
                 image_bmp = Nothing
             End If
 
-            origfile = Me.TextBoxImageFilename.Text
-            image_bmp = New Bitmap(origfile)
+            image_bmp = New Bitmap(Me.TextBoxImageFilename.Text)
             ' libgdiplus reads no resolution from BMP and some JPEG files and gives 0 dpi,
             ' where GDI+ gives 96; the ratio below divides by it.
             If image_bmp.HorizontalResolution = 0 Or image_bmp.VerticalResolution = 0 Then image_bmp.SetResolution(96, 96)
