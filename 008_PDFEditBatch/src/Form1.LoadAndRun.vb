@@ -19,7 +19,7 @@ Partial Public Class Form1
 
         Dim code As String
         Dim c As Color
-        Dim currentV As String
+        Dim stampdefault As String
 
         Dim regKey As Microsoft.Win32.RegistryKey
         ' OpenSubKey returns Nothing when the key does not exist, so the key is created below and
@@ -50,9 +50,9 @@ Partial Public Class Form1
         def_pposition = regKey.GetValue("WatermarkPosition", 1)
         def_pangle = regKey.GetValue("WatermarkAngle", 1)
 
-        currentV = regKey.GetValue("StampDefault", "Confidential;Draft;Paid;FYI")
-        Dim stringdef As String
-        stringdef = regKey.GetValue("WatermarkDefault", "Copyright;Draft;Confidential")
+        stampdefault = regKey.GetValue("StampDefault", "Confidential;Draft;Paid;FYI")
+        Dim watermarkdefault As String
+        watermarkdefault = regKey.GetValue("WatermarkDefault", "Copyright;Draft;Confidential")
 
         TextBoxBarcodeLeft.Text = regKey.GetValue("BarcodeLeft", "")
         TextBoxBarcodeTop.Text = regKey.GetValue("BarcodeTop", "")
@@ -93,22 +93,22 @@ Partial Public Class Form1
         ComboBoxAnnotationFont.Items.Add("Courier")
         ComboBoxAnnotationFont.SelectedIndex = 0
 
-        Dim stringarray() As String
-        stringarray = stringdef.Split(";")
+        Dim watermarklist() As String
+        watermarklist = watermarkdefault.Split(";")
         ComboBoxWatermarks.Items.Clear()
         ComboBoxWatermarks.Items.Add("[None]")
-        For i As Integer = 0 To stringarray.GetUpperBound(0)
-            ComboBoxWatermarks.Items.Add(stringarray(i))
+        For i As Integer = 0 To watermarklist.GetUpperBound(0)
+            ComboBoxWatermarks.Items.Add(watermarklist(i))
         Next
         ComboBoxWatermarks.SelectedIndex = 0
 
-        Dim stringarrays() As String
-        stringarrays = currentV.Split(";")
+        Dim stamplist() As String
+        stamplist = stampdefault.Split(";")
 
         ComboBoxStamps.Items.Clear()
         ComboBoxStamps.Items.Add("[None]")
-        For i As Integer = 0 To stringarrays.GetUpperBound(0)
-            ComboBoxStamps.Items.Add(stringarrays(i))
+        For i As Integer = 0 To stamplist.GetUpperBound(0)
+            ComboBoxStamps.Items.Add(stamplist(i))
         Next
         ComboBoxStamps.SelectedIndex = 0
 

@@ -123,7 +123,7 @@ Partial Public Class Form1
                 End If
 
                 If editmatrix(0) And pagesmatrix(0, i) Then
-                    Dim flag_bottom_right As Boolean
+                    Dim flag_bottom As Boolean
                     ' Indexes 0, 1 and 2 are the bottom-left, bottom-centre and bottom-right
                     ' presets, with a 4 point margin except when centred. Any other index uses the
                     ' stored position.
@@ -131,19 +131,19 @@ Partial Public Class Form1
                         annotation_left = 4
                         annotation_top = page.Height - 4
                         annotation_alignment = 0
-                        ' flag_bottom_right makes the anchor the bottom of the text block, so the
+                        ' flag_bottom makes the anchor the bottom of the text block, so the
                         ' lines are stacked upwards from it.
-                        flag_bottom_right = True
+                        flag_bottom = True
                     ElseIf ComboBoxAnnotationAlignmentDirect.SelectedIndex = 1 Then
                         annotation_left = page.Width / 2
                         annotation_top = page.Height
                         annotation_alignment = 1
-                        flag_bottom_right = True
+                        flag_bottom = True
                     ElseIf ComboBoxAnnotationAlignmentDirect.SelectedIndex = 2 Then
                         annotation_left = page.Width - 4
                         annotation_top = page.Height - 4
                         annotation_alignment = 2
-                        flag_bottom_right = True
+                        flag_bottom = True
                     Else
                         ' The entered position is read again for each page, as the redaction's is.
                         annotation_left = Val(TextBoxAnnotationLeft.Text) * 72 / cm
@@ -155,7 +155,7 @@ Partial Public Class Form1
                         End If
                         If annotation_top < 0 Then
                             annotation_top = page.Height - 4
-                            flag_bottom_right = True
+                            flag_bottom = True
                         End If
                     End If
 
@@ -176,7 +176,7 @@ Partial Public Class Form1
                         End If
 
                         Application.DoEvents()
-                        If flag_bottom_right Then
+                        If flag_bottom Then
                             If annotation_alignment = 0 Then
                                 ' The line's y is the anchor minus the block height plus j line
                                 ' heights plus half the font size. For example, 788 - 36 + 12 * 1

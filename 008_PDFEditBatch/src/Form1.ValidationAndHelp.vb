@@ -18,8 +18,8 @@ Partial Public Class Form1
       Dim g As Graphics = Me.CreateGraphics()
       Dim font_size As Single = 96
       Dim rotate As Single
-      Dim e As Single
-      Dim s As Single
+      Dim sine As Single
+      Dim cosine As Single
       Dim hw As Single
       Dim hh As Single
       Dim bm As Bitmap
@@ -66,18 +66,18 @@ Partial Public Class Form1
       Next i
 
       ' Rotate. Counterclockwise angles are negative
-      rotate = CSng(Single.Parse(angle) * Math.PI / 180)
-      e = CSng(Math.Sin(rotate))
-      s = CSng(Math.Cos(rotate))
+      rotate = CSng(angle * Math.PI / 180)
+      sine = CSng(Math.Sin(rotate))
+      cosine = CSng(Math.Cos(rotate))
 
       Dim X, Y As Single
       For i As Int64 = 0 To 3
         X = pts(i).X
         Y = pts(i).Y
-        ' With e = sin and s = cos, at 90 degrees the corner (-150, -50) becomes (-50, 150).
+        ' At 90 degrees the corner (-150, -50) becomes (-50, 150).
         ' Point holds integers, so each result is rounded.
-        pts(i).X = CInt(X * s + Y * e)
-        pts(i).Y = CInt(-X * e + Y * s)
+        pts(i).X = CInt(X * cosine + Y * sine)
+        pts(i).Y = CInt(-X * sine + Y * cosine)
       Next i
 
       ' now translate the point so that the entire rotated text can be displayed 
