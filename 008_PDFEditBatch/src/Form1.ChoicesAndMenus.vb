@@ -742,7 +742,7 @@ Partial Public Class Form1
         End Select
     End Sub
 
-    Private Sub ButtonEditClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonEditClear.Click
+    Private Sub ButtonAnnotationClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonAnnotationClear.Click
         cleartabs(0)
     End Sub
     Private Sub ButtonWatermarkClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonWatermarkClear.Click

@@ -32,7 +32,7 @@ Partial Class Form1
         Me.TabPageAnnotation = New System.Windows.Forms.TabPage
         Me.LinkLabelSpecialCharacters = New System.Windows.Forms.LinkLabel
         Me.LinkLabelPlaceholders = New System.Windows.Forms.LinkLabel
-        Me.ButtonEditClear = New System.Windows.Forms.Button
+        Me.ButtonAnnotationClear = New System.Windows.Forms.Button
         Me.CheckBoxAnnotationItalic = New System.Windows.Forms.CheckBox
         Me.CheckBoxAnnotationUnderline = New System.Windows.Forms.CheckBox
         Me.CheckBoxAnnotationBold = New System.Windows.Forms.CheckBox
@@ -360,7 +360,7 @@ Partial Class Form1
         Me.TabPageAnnotation.BackColor = System.Drawing.SystemColors.ActiveBorder
         Me.TabPageAnnotation.Controls.Add(Me.LinkLabelSpecialCharacters)
         Me.TabPageAnnotation.Controls.Add(Me.LinkLabelPlaceholders)
-        Me.TabPageAnnotation.Controls.Add(Me.ButtonEditClear)
+        Me.TabPageAnnotation.Controls.Add(Me.ButtonAnnotationClear)
         Me.TabPageAnnotation.Controls.Add(Me.CheckBoxAnnotationItalic)
         Me.TabPageAnnotation.Controls.Add(Me.CheckBoxAnnotationUnderline)
         Me.TabPageAnnotation.Controls.Add(Me.CheckBoxAnnotationBold)
@@ -401,15 +401,15 @@ Partial Class Form1
         Me.LinkLabelPlaceholders.TabStop = True
         Me.LinkLabelPlaceholders.Text = "Placeholders"
         '
-        'ButtonEditClear
+        'ButtonAnnotationClear
         '
-        Me.ButtonEditClear.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.ButtonEditClear.Location = New System.Drawing.Point(504, 206)
-        Me.ButtonEditClear.Name = "ButtonEditClear"
-        Me.ButtonEditClear.Size = New System.Drawing.Size(56, 20)
-        Me.ButtonEditClear.TabIndex = 17
-        Me.ButtonEditClear.TabStop = False
-        Me.ButtonEditClear.Text = "Clear"
+        Me.ButtonAnnotationClear.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.ButtonAnnotationClear.Location = New System.Drawing.Point(504, 206)
+        Me.ButtonAnnotationClear.Name = "ButtonAnnotationClear"
+        Me.ButtonAnnotationClear.Size = New System.Drawing.Size(56, 20)
+        Me.ButtonAnnotationClear.TabIndex = 17
+        Me.ButtonAnnotationClear.TabStop = False
+        Me.ButtonAnnotationClear.Text = "Clear"
         '
         'CheckBoxAnnotationItalic
         '

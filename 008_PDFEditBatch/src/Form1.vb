@@ -37,7 +37,7 @@ Partial Public Class Form1
     Friend WithEvents TabControl2 As System.Windows.Forms.TabControl
     Friend WithEvents TabPageAnnotation As System.Windows.Forms.TabPage
     Friend WithEvents LinkLabelPlaceholders As System.Windows.Forms.LinkLabel
-    Friend WithEvents ButtonEditClear As System.Windows.Forms.Button
+    Friend WithEvents ButtonAnnotationClear As System.Windows.Forms.Button
     Friend WithEvents CheckBoxAnnotationItalic As System.Windows.Forms.CheckBox
     Friend WithEvents CheckBoxAnnotationUnderline As System.Windows.Forms.CheckBox
     Friend WithEvents CheckBoxAnnotationBold As System.Windows.Forms.CheckBox
