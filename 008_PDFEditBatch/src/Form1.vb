@@ -159,7 +159,7 @@ Partial Public Class Form1
     ''' As a form field it keeps its value between runs. A cancel leaves it True until code sets it
     ''' back to False, so it must be cleared before a new run starts.
     ''' </summary>
-    Private abort As Boolean                     'if this variable is set to TRUE during the ProcessFiles()-function, the function is canceled
+    Private abort As Boolean                     'if this variable is set to TRUE during the runOK()-function, the function is canceled
     ''' <summary>
     ''' This is Integer, so it holds counts up to 2147483647, and it starts at 0.
     ''' </summary>
@@ -169,7 +169,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' This starts as Nothing, and showing it before it is set displays empty text.
     ''' </summary>
-    Private Points_msg As String                 'The string to show the size of the Pages selected with mouse
+    Private Points_msg As String                 'The help text on points, cm and negative positions
     ''' <summary>
     ''' A Bitmap holds a GDI+ handle. Dispose the one held here before assigning another, because
     ''' dropped bitmaps keep their handle until finalized.
@@ -204,7 +204,7 @@ Partial Public Class Form1
     ''' This starts as Nothing until a folder is chosen.
     ''' </summary>
     Private origfolder As String
-    'variables for annotation
+    'variables for redaction
     ''' <summary>
     ''' One As clause covers all four names, so each is Integer. A fractional value such as 12.5 has
     ''' to be rounded before it is stored here.
@@ -212,8 +212,8 @@ Partial Public Class Form1
     Private redaction_left, redaction_top, redaction_width, redaction_height As Integer
     'variables for watermark
     ''' <summary>
-    ''' Each name takes the type of the As clause that follows it. watermark_location is therefore
-    ''' Single and watermark_angle is Integer, so an angle like 45.5 cannot be kept.
+    ''' watermark_location is Single. watermark_angle, declared with the watermark font, is
+    ''' Integer, so an angle like 45.5 cannot be kept.
     ''' </summary>
     Private watermark_location As Single
     ''' <summary>
