@@ -958,7 +958,7 @@ TryFN:
     End Sub
 
     Private Sub TextBoxStartingNumber_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
-        If Not IsNumeric(e.KeyChar) And e.KeyChar <> ControlChars.Back Then
+        If Not IsNumeric(e.KeyChar) And Asc(e.KeyChar) <> Keys.Back Then
             e.Handled = True
         End If
     End Sub
