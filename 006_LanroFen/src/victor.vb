@@ -2,7 +2,7 @@
 
 Imports System.Runtime.InteropServices
 
-Module Module3
+Module victor
 
     ' ---- Types -----
     Structure imgdes
