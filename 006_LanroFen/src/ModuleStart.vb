@@ -88,7 +88,7 @@ Module ModuleStart
         Dim rv As Integer
         Dim rp As Boolean
         Dim sublstr As String
-        Dim jpegflag As Boolean
+        Dim tiffheader As Boolean
         Dim ow, tiff, errpar As String
         Dim NumBytesRead As Integer
         Dim fStream As FileStream
@@ -297,10 +297,10 @@ Module ModuleStart
 
         Else
 
-            jpegflag = False
+            tiffheader = False
             ' Sources with any other extension, ".tiff" among them, have their first three bytes
             ' compared with "II*", the start of a little-endian TIFF header. A match sends them
-            ' through the TIFF branch via jpegflag.
+            ' through the TIFF branch via tiffheader.
             If ext_source <> ".tif" And ext_source <> ".pdf" And ext_source <> ".png" _
              And ext_source <> ".gif" And ext_source <> ".jpg" And ext_source <> ".bmp" Then
 
@@ -315,7 +315,7 @@ Module ModuleStart
                 fStream.Close()
                 binRead.Close()
 
-                If fileheader = "II*" Then jpegflag = True
+                If fileheader = "II*" Then tiffheader = True
             End If
 
             ' If append is set, output file NOT a TIFF, and serialzation is false
@@ -369,7 +369,7 @@ Module ModuleStart
             End If
 
             ' TIFF Source
-            If ext_source = ".tif" Or jpegflag = True Then
+            If ext_source = ".tif" Or tiffheader = True Then
                 ' TIFF Source file
 
                 If vimage.buffwidth <> 0 Then freeimage(vimage)
