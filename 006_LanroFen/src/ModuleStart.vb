@@ -378,7 +378,7 @@ Module ModuleStart
                 rcode = tiffgetpageinfo(sourcefile, nrpages, arr, 1)
 
                 ' Cannot open file 
-                If rcode <> 0 Then
+                If rcode <> NO_ERROR Then
                     writelogfile(sourcefile, "Cannot open file.")
                     excode = 107
                     closingprogram()
@@ -705,7 +705,7 @@ Module ModuleStart
             origresolutiony = tdataex.yres
             sourcebits = tdataex.vbitcount
 
-            If rcode <> 0 Then Return "ProcessMultiTiff1"
+            If rcode <> NO_ERROR Then Return "ProcessMultiTiff1"
 
             ' Code 0 keeps each page's own compression, except that 32773 is written as 82 and 0
             ' as 81.
@@ -774,16 +774,16 @@ Module ModuleStart
                     rcode = savetif(dest, vimage, imagecompression)
 
                     ' A -9 result is retried once with code 81 before the failure is reported.
-                    If rcode = -9 Then rcode = savetif(dest, vimage, 81)
+                    If rcode = BAD_CMP Then rcode = savetif(dest, vimage, 81)
 
 
                 Else
                     rcode = savetifpage(dest, vimage, imagecompression, 0)
-                    If rcode = -9 Then rcode = savetifpage(dest, vimage, 81, 0)
+                    If rcode = BAD_CMP Then rcode = savetifpage(dest, vimage, 81, 0)
 
 
                 End If
-                If rcode <> 0 Then Return "ProcessMultiTiffSave1"
+                If rcode <> NO_ERROR Then Return "ProcessMultiTiffSave1"
 
 
 
@@ -791,15 +791,15 @@ Module ModuleStart
                 tiffsetxyresolution(origresolutionx, origresolutiony, 2)
                 If i = 0 Or newdestfile Then
                     rcode = savetif(destname, vimage, imagecompression)
-                    If rcode = -9 Then rcode = savetif(destname, vimage, 81)
+                    If rcode = BAD_CMP Then rcode = savetif(destname, vimage, 81)
 
                 Else
                     rcode = savetifpage(destname, vimage, imagecompression, 0)
-                    If rcode = -9 Then rcode = savetifpage(destname, vimage, 81, 0)
+                    If rcode = BAD_CMP Then rcode = savetifpage(destname, vimage, 81, 0)
 
 
                 End If
-                If rcode <> 0 Then Return "ProcessMultiTiffSave2"
+                If rcode <> NO_ERROR Then Return "ProcessMultiTiffSave2"
 
                 ' Convert Multiple pages to PDF
                 If newdestfile Then
@@ -882,7 +882,7 @@ Module ModuleStart
         sourceheight = tdataex.length
         sourcebits = tdataex.vbitcount
 
-        If rcode <> 0 Then Return "ProcessSingleTiff1"
+        If rcode <> NO_ERROR Then Return "ProcessSingleTiff1"
 
         If Tiffcompression = 0 Then ' If Compression set to the same as source
             imagecompression = tdataex.comp
@@ -936,8 +936,8 @@ Module ModuleStart
                 tmpfile = Path.GetTempFileName
 
                 rcode = savetif(tmpfile, vimage, imagecompression)
-                If rcode = -9 Then rcode = savetif(tmpfile, vimage, 81)
-                If rcode <> 0 Then Return "ProcessSingleTiffSave2"
+                If rcode = BAD_CMP Then rcode = savetif(tmpfile, vimage, 81)
+                If rcode <> NO_ERROR Then Return "ProcessSingleTiffSave2"
                 Try
                     System.IO.File.Delete(dest)
                     System.Windows.Forms.Application.DoEvents()
@@ -953,16 +953,16 @@ Module ModuleStart
 
             Else
                 rcode = savetif(dest, vimage, imagecompression)
-                If rcode = -9 Then rcode = savetif(dest, vimage, 81)
-                If rcode <> 0 Then Return "ProcessSingleTiffSave1"
+                If rcode = BAD_CMP Then rcode = savetif(dest, vimage, 81)
+                If rcode <> NO_ERROR Then Return "ProcessSingleTiffSave1"
             End If
         ElseIf ext_dest = ".pdf" Then
             tiffsetxyresolution(origresolutionx, origresolutiony, 2)
 
             tmpfile = Path.GetTempFileName
             rcode = savetif(tmpfile, vimage, imagecompression)
-            If rcode = -9 Then rcode = savetif(tmpfile, vimage, 81)
-            If rcode <> 0 Then Return "ProcessSingleTiffSave2"
+            If rcode = BAD_CMP Then rcode = savetif(tmpfile, vimage, 81)
+            If rcode <> NO_ERROR Then Return "ProcessSingleTiffSave2"
 
         Else ' Other
             bmp = Drawing.Bitmap.FromHbitmap(vimage.hBitmap)
@@ -1052,8 +1052,8 @@ Module ModuleStart
                 tmpfile = Path.GetTempFileName
 
                 rcode = savetif(tmpfile, vimage, imagecompression)
-                If rcode = -9 Then rcode = savetif(tmpfile, vimage, 81)
-                If rcode <> 0 Then Return "ProcessSingleOtherSave2"
+                If rcode = BAD_CMP Then rcode = savetif(tmpfile, vimage, 81)
+                If rcode <> NO_ERROR Then Return "ProcessSingleOtherSave2"
 
             Else
 
@@ -1075,14 +1075,14 @@ Module ModuleStart
                 Else
                     rcode = savetif(dest, vimage, imagecompression)
                 End If
-                If rcode = -9 Then
+                If rcode = BAD_CMP Then
                     If append And System.IO.File.Exists(dest) Then
                         rcode = savetifpage(dest, vimage, 81, 0)
                     Else
                         rcode = savetif(dest, vimage, 81)
                     End If
                 End If
-                If rcode <> 0 Then Return "ProcessSingleOtherSave1"
+                If rcode <> NO_ERROR Then Return "ProcessSingleOtherSave1"
             End If
 
 
@@ -1221,7 +1221,7 @@ Module ModuleStart
                     rcode = savetifpage(destfile, vimage, ImageComp, 0)
                 End If
 
-                If rcode <> 0 Then Return "ProcessMultiPDF"
+                If rcode <> NO_ERROR Then Return "ProcessMultiPDF"
 
 
             Else
@@ -1360,7 +1360,7 @@ Module ModuleStart
             Else
                 rcode = savetif(destfile, vimage, comp)
             End If
-            If rcode <> 0 Then Return "ProcessSinglePDFSave1"
+            If rcode <> NO_ERROR Then Return "ProcessSinglePDFSave1"
         End If
         Return ""
 
