@@ -1763,18 +1763,18 @@ Module ModuleStart
         Dim SW As StreamWriter
         Dim i1 As Integer
         Dim dt As DateTime
-        Dim label2msg As String
+        Dim pageline As String
         Dim text As String
 
 
         Try
             Beep()
             text = ""
-            label2msg = ""
+            pageline = ""
             ' currentpage counts from 0, so errors on the first page, and errors raised outside
             ' page loops, log no page line.
-            If currentpage > 0 Then label2msg = "Page: " & (currentpage + 1)
-            text = "Source File: " & file & vbCrLf & "Error: " & err & vbCrLf & label2msg
+            If currentpage > 0 Then pageline = "Page: " & (currentpage + 1)
+            text = "Source File: " & file & vbCrLf & "Error: " & err & vbCrLf & pageline
 
 
             If destfile <> "" Then
