@@ -1761,7 +1761,6 @@ Module ModuleStart
         Dim FS As FileStream
         Dim logfilepath, logfile As String
         Dim SW As StreamWriter
-        Dim i1 As Integer
         Dim dt As DateTime
         Dim pageline As String
         Dim text As String
@@ -1802,7 +1801,6 @@ Module ModuleStart
 
             dt = Now
             System.Windows.Forms.Application.DoEvents()
-            i1 = 100000 + ((dt.Hour * 3600) + (dt.Minute * 60) + dt.Second)
             logfile = dt.Year & Format(dt.Month, "00") & Format(dt.Day, "00")
             logfile = logfilepath & "\" & logfile & ".txt"
             FS = New FileStream(logfile, FileMode.Append)
