@@ -1897,7 +1897,7 @@ Module ModuleStart
                         ByVal inputfilename2 As String, _
                         ByVal outputfilename As String) As Boolean
         Dim existfile As Boolean = False
-        Dim outfile As String
+        Dim tmpfile As String
         Dim pndoc As PDFDocument
         Dim pdfexiststream2 As O2S.Components.PDF4NET.PDFFile.PDFFile
         Dim pdfexiststream1 As O2S.Components.PDF4NET.PDFFile.PDFFile
@@ -1911,10 +1911,10 @@ Module ModuleStart
         If File.Exists(inputfilename1) Then existfile = True
 
         If existfile Then
-            outfile = System.IO.Path.GetTempFileName
+            tmpfile = System.IO.Path.GetTempFileName
             Try
-                If System.IO.File.Exists(outfile) Then System.IO.File.Delete(outfile)
-                System.IO.File.Copy(inputfilename1, outfile)
+                If System.IO.File.Exists(tmpfile) Then System.IO.File.Delete(tmpfile)
+                System.IO.File.Copy(inputfilename1, tmpfile)
             Catch ex As Exception
                 Return False
             End Try
@@ -1928,7 +1928,7 @@ Module ModuleStart
             pndoc.SerialNumber = "YOUR-PDF4NET-SERIAL"
 
             If existfile Then
-                pdfexiststream1 = O2S.Components.PDF4NET.PDFFile.PDFFile.FromFile(outfile)
+                pdfexiststream1 = O2S.Components.PDF4NET.PDFFile.PDFFile.FromFile(tmpfile)
                 exstpages1 = pdfexiststream1.PagesCount
             End If
             pdfexiststream2 = O2S.Components.PDF4NET.PDFFile.PDFFile.FromFile(inputfilename2)
@@ -1973,7 +1973,7 @@ Module ModuleStart
             ' none, the output begun here is deleted.
             If System.IO.File.Exists(inputfilename1) Then
                 System.IO.File.Delete(inputfilename1)
-                If existfile Then System.IO.File.Copy(outfile, inputfilename1)
+                If existfile Then System.IO.File.Copy(tmpfile, inputfilename1)
             End If
             Return False
         End Try
@@ -1995,7 +1995,7 @@ Module ModuleStart
         stream.Close()
         stream = Nothing
 
-        If System.IO.File.Exists(outfile) Then System.IO.File.Delete(outfile)
+        If System.IO.File.Exists(tmpfile) Then System.IO.File.Delete(tmpfile)
 
         Return True
 
