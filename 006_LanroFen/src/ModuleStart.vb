@@ -659,16 +659,16 @@ Module ModuleStart
         Dim fname As String
         Dim dn As String
         Dim destn As String
-        Dim destname As String = ""
+        Dim tmptiff As String = ""
         Dim i As Integer
         Dim newdestfile As Boolean
         destn = dest
         newdestfile = False
 
-        ' destname collects the pages when the output is PDF (other outputs take no temp file).
+        ' tmptiff collects the pages when the output is PDF (other outputs take no temp file).
         ' convertTiff2PDF deletes it after use, so with numbered PDF output each page recreates it
         ' with savetif and is converted on its own.
-        If ext_dest = ".pdf" Then destname = Path.GetTempFileName
+        If ext_dest = ".pdf" Then tmptiff = Path.GetTempFileName
 
         For i = 0 To nrpages - 1
 
@@ -790,12 +790,12 @@ Module ModuleStart
             ElseIf ext_dest = ".pdf" Then
                 tiffsetxyresolution(origresolutionx, origresolutiony, 2)
                 If i = 0 Or newdestfile Then
-                    rcode = savetif(destname, vimage, imagecompression)
-                    If rcode = BAD_CMP Then rcode = savetif(destname, vimage, 81)
+                    rcode = savetif(tmptiff, vimage, imagecompression)
+                    If rcode = BAD_CMP Then rcode = savetif(tmptiff, vimage, 81)
 
                 Else
-                    rcode = savetifpage(destname, vimage, imagecompression, 0)
-                    If rcode = BAD_CMP Then rcode = savetifpage(destname, vimage, 81, 0)
+                    rcode = savetifpage(tmptiff, vimage, imagecompression, 0)
+                    If rcode = BAD_CMP Then rcode = savetifpage(tmptiff, vimage, 81, 0)
 
 
                 End If
@@ -803,8 +803,8 @@ Module ModuleStart
 
                 ' Convert Multiple pages to PDF
                 If newdestfile Then
-                    If System.IO.File.Exists(destname) Then
-                        resp = convertTiff2PDF(destname, dest)
+                    If System.IO.File.Exists(tmptiff) Then
+                        resp = convertTiff2PDF(tmptiff, dest)
                         If resp <> "" Then Return "ProcessMultiTiffSavePDF1 "
                         System.Windows.Forms.Application.DoEvents()
                     Else
@@ -840,8 +840,8 @@ Module ModuleStart
 
         ' Convert Multiple pages to PDF
         If ext_dest = ".pdf" And Not newdestfile Then
-            If System.IO.File.Exists(destname) Then
-                resp = convertTiff2PDF(destname, dest)
+            If System.IO.File.Exists(tmptiff) Then
+                resp = convertTiff2PDF(tmptiff, dest)
                 If resp <> "" Then Return "ProcessMultiTiffSavePDF1 "
                 System.Windows.Forms.Application.DoEvents()
             Else
