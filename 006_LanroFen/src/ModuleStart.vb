@@ -656,7 +656,7 @@ Module ModuleStart
         ' Colllect data about the source image
 
         Dim imagecompression As Integer
-        Dim fname As String
+        Dim pagesuffix As String
         Dim dn As String
         Dim destn As String
         Dim tmptiff As String = ""
@@ -816,15 +816,15 @@ Module ModuleStart
                 bmp = Drawing.Bitmap.FromHbitmap(vimage.hBitmap)
                 bmp.SetResolution(origresolutionx, origresolutiony)
 
-                fname = ""
+                pagesuffix = ""
                 If Not newdestfile Then
                     ' Unnumbered multi-page output to a single-image format gets a five-digit page
                     ' suffix. Page index 0 gives 100001, which is cut to "_00001". Past 99999
                     ' pages the suffixes repeat.
-                    fname = "_" & (100000 + i + 1).ToString.Substring(1)
+                    pagesuffix = "_" & (100000 + i + 1).ToString.Substring(1)
                 End If
-                dn = Path.GetDirectoryName(dest) & Path.DirectorySeparatorChar & Path.GetFileNameWithoutExtension(dest) & fname & ext_dest
-                If (fname <> "" Or newdestfile) Then
+                dn = Path.GetDirectoryName(dest) & Path.DirectorySeparatorChar & Path.GetFileNameWithoutExtension(dest) & pagesuffix & ext_dest
+                If (pagesuffix <> "" Or newdestfile) Then
                     ' An existing file stops the conversion unless ow=1 has set serialoverwrite.
                     ' ow=2 leaves it False.
                     If File.Exists(dn) Then If Not serialoverwrite Then Return "Serialization: Overwrite option not set."
@@ -1108,7 +1108,7 @@ Module ModuleStart
     Public Function processmultipagePDF(ByVal sourcefile As String, ByVal destfile As String) As String
         Dim destfilename, dn As String
         Dim j As Integer
-        Dim fname As String
+        Dim pagesuffix As String
         Dim newdestfile As Boolean
         Dim xres, yres As Integer
         Dim pgsize As O2S.Components.PDFRender4NET.PDFSize
@@ -1228,13 +1228,13 @@ Module ModuleStart
                 bmp = Drawing.Bitmap.FromHbitmap(vimage.hBitmap)
                 bmp.SetResolution(xres, yres)
 
-                fname = ""
+                pagesuffix = ""
                 If Not newdestfile Then
                     ' Same five-digit page suffix as in processmultipageTiff.
-                    fname = "_" & (100000 + j + 1).ToString.Substring(1)
+                    pagesuffix = "_" & (100000 + j + 1).ToString.Substring(1)
                 End If
-                dn = Path.GetDirectoryName(destfile) & Path.DirectorySeparatorChar & Path.GetFileNameWithoutExtension(destfile) & fname & ext_dest
-                If fname <> "" Or newdestfile Then
+                dn = Path.GetDirectoryName(destfile) & Path.DirectorySeparatorChar & Path.GetFileNameWithoutExtension(destfile) & pagesuffix & ext_dest
+                If pagesuffix <> "" Or newdestfile Then
                     If File.Exists(dn) Then If Not serialoverwrite Then Return "Serialization: Overwrite option not set."
                 End If
                 resp = savebitmap(dn)
