@@ -1666,7 +1666,7 @@ Module ModuleStart
 
 
     End Function
-    Public Function serialize(ByVal f As String, ByVal p As Integer) As String
+    Public Function serialize(ByVal template As String, ByVal page As Integer) As String
 
         Dim st As Integer
         Dim en As Integer
@@ -1674,25 +1674,25 @@ Module ModuleStart
 
             ' ---------------- Receives file name with serial number on the format [+xxxxxxxx]
             ' ---------------- Changes xxxxxxxx to filename with new serial number
-            Dim resp, resp2 As String
+            Dim prefix, suffix As String
             Dim l, l2 As String
             Dim s As Long
-            st = f.IndexOf("[+")
-            en = f.IndexOf("]", st)
+            st = template.IndexOf("[+")
+            en = template.IndexOf("]", st)
             ' Each of these throws inside this Try and returns "error", which every caller checks:
             ' a missing "]", an empty or non-numeric field, or more than 10 digits.
-            resp = f.Substring(0, st - 0)
-            resp2 = f.Substring(en + 1)
-            l = f.Substring(st + 2, en - st - 2)
+            prefix = template.Substring(0, st)
+            suffix = template.Substring(en + 1)
+            l = template.Substring(st + 2, en - st - 2)
             l2 = l.Length
             s = l
             ' Adding 10000000000 keeps the leading zeros when the number is cut back to its
-            ' original width. Example: "scan[+0007].tif" with p = 3 gives 10000000010, whose last
+            ' original width. Example: "scan[+0007].tif" with page = 3 gives 10000000010, whose last
             ' 4 digits are "0010", so the result is "scan0010.tif". The brackets are dropped.
-            s = (10000000000 + s + p)
+            s = (10000000000 + s + page)
             l = s.ToString().Substring(11 - l2)
 
-            Return resp & l & resp2
+            Return prefix & l & suffix
 
         Catch ex As Exception
             Return "error"
