@@ -1708,7 +1708,7 @@ Module ModuleStart
 
             Dim pdfdoc As PDFDocument
             Dim pdffi As O2S.Components.PDF4NET.PDFFile.PDFFile
-            Dim xarr() As O2S.Components.PDF4NET.PDFFile.PDFImportedPage
+            Dim pages() As O2S.Components.PDF4NET.PDFFile.PDFImportedPage
             Dim fn As String
             Dim i As Integer
 
@@ -1717,14 +1717,14 @@ Module ModuleStart
             ' Number of pages in PDF source
             nrpages = pdffi.PagesCount
 
-            xarr = pdffi.ExtractPages("0-" & (nrpages - 1).ToString)
+            pages = pdffi.ExtractPages("0-" & (nrpages - 1).ToString)
 
             System.Windows.Forms.Application.DoEvents()
 
-            For i = 0 To xarr.GetUpperBound(0)
+            For i = 0 To pages.GetUpperBound(0)
                 pdfdoc = New PDFDocument()
                 pdfdoc.SerialNumber = "YOUR-PDF4NET-SERIAL"
-                pdfdoc.Pages.Add(xarr(i))
+                pdfdoc.Pages.Add(pages(i))
                 ' Page i takes the template's number plus i. For example, "p[+01].pdf" gives
                 ' p01.pdf, then p02.pdf, and so on.
                 fn = serialize(destfile, i)
