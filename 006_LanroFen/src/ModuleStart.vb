@@ -50,17 +50,17 @@ Module ModuleStart
     ''' </summary>
     Public Sub main()
         Dim c As Integer
-        Dim dd As String
+        Dim arg As String
 
 
         Application.EnableVisualStyles()
         Application.DoEvents()
         Dim args() As String = System.Environment.GetCommandLineArgs
-        For Each dd In args
+        For Each arg In args
             ' Arguments after the program path are joined with single spaces, so an unquoted path
             ' that the shell split at single spaces is rebuilt. Options are separated by ";", not
             ' by spaces.
-            If c > 0 Then cmd = cmd & dd + " "
+            If c > 0 Then cmd = cmd & arg + " "
             c = c + 1
         Next
 
