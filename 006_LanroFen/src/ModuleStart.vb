@@ -536,8 +536,7 @@ Module ModuleStart
     ''' </summary>
     Public Function closingprogram() As Boolean
 
-        Dim m As StatusForm = New StatusForm
-        Application.Run(m)
+        Application.Run(New StatusForm)
 
     End Function
 
