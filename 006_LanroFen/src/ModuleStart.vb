@@ -86,7 +86,6 @@ Module ModuleStart
         Dim i As Integer
         Dim newdestfile As Boolean
         Dim rv As Integer
-        Dim rp As Boolean
         Dim sublstr As String
         Dim tiffheader As Boolean
         Dim ow, tiff, errpar As String
@@ -273,11 +272,9 @@ Module ModuleStart
 
             Else ' Append PDF
                 If append Then
-                    rp = True
                     ' destfile is both the first input and the output, so the source's pages end
                     ' up after the existing ones.
-                    rp = appendpdf(destfile, sourcefile, destfile)
-                    If Not rp Then
+                    If Not appendpdf(destfile, sourcefile, destfile) Then
                         writelogfile(sourcefile, "Append PDF failed.")
                         excode = 106
                         closingprogram()
