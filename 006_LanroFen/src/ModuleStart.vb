@@ -1371,7 +1371,6 @@ Module ModuleStart
         Dim img As Drawing.Bitmap = Nothing
         Dim dimension As Drawing.Imaging.FrameDimension
         Dim pages As Integer
-        Dim startpage, endpage As Integer
         Dim i As Integer
         Dim page As O2S.Components.PDF4NET.PDFPage
 
@@ -1385,9 +1384,7 @@ Module ModuleStart
             ' If no frames then reset to 1
             If pages < 1 Then pages = 1
 
-            startpage = 0
-            endpage = pages - 1
-            For i = startpage To endpage
+            For i = 0 To pages - 1
                 currentpage = i
                 System.Windows.Forms.Application.DoEvents()
                 If i > 0 Then
