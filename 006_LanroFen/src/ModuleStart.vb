@@ -1558,7 +1558,6 @@ Module ModuleStart
             Dim imagedata As Imaging.BitmapData
             Dim ImageHt As Integer
             Dim ImageDataPtr As IntPtr
-            Dim ImageDataPtr2 As IntPtr
 
             Dim ImageWidth As Integer
             ImageWidth = bmp.Width
@@ -1574,8 +1573,6 @@ Module ModuleStart
 
 
             ' Create vimage2 from the bitmap, passing the bitmap pointer.
-
-            ImageDataPtr2 = ImageDataPtr
 
 
             If vimage2.buffwidth <> 0 Then freeimage(vimage2)
@@ -1603,14 +1600,12 @@ Module ModuleStart
                 ' Modify source offset according to number of bytes
                 tmpImagePtrOfs = ll * NumBytesPerScanline
                 v = (ImageHt - ll - 1) * vimage2.buffwidth
-                CopyData(tmpImagePtr + v, ImageDataPtr2 + tmpImagePtrOfs, ImageWidth * NumBytesPerPixel)
+                CopyData(tmpImagePtr + v, ImageDataPtr + tmpImagePtrOfs, ImageWidth * NumBytesPerPixel)
 
             Next ll
 
             bmp.UnlockBits(imagedata)
             bmp.Dispose()
-
-            Dim IntPtrtmp As IntPtr = Nothing
 
             If vimage3.buffwidth <> 0 Then freeimage(vimage3)
             rcode = allocimage(vimage3, ImageWidth, ImageHt, 8)
@@ -1621,8 +1616,7 @@ Module ModuleStart
             If vimage.buffwidth <> 0 Then freeimage(vimage)
             rcode = allocimage(vimage, ImageWidth, ImageHt, 1)
 
-            Dim inum As Integer = 1
-            rcode = convert8bitto1bit(inum, vimage3, vimage)
+            rcode = convert8bitto1bit(1, vimage3, vimage)
             If vimage3.buffwidth <> 0 Then freeimage(vimage3)
             If vimage2.buffwidth <> 0 Then freeimage(vimage2)
 
