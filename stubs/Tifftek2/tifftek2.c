@@ -1,6 +1,6 @@
 /*
  * Stand-in for the Windows Tifftek2.DLL (the Victor-style TIFF and imaging library that
- * victor.vb and Module3.vb call through `Declare ... Lib`), written in C over libtiff and
+ * 008's and 006's victor.vb call through `Declare ... Lib`), written in C over libtiff and
  * libgdiplus so Mono can load it as libtifftek2.so through a <dllmap>. It holds only the
  * functions the parts call, with the behaviour their callers rely on.
  *
@@ -23,7 +23,7 @@
 #include <string.h>
 #include <tiffio.h>
 
-/* error codes as Module3.vb names them */
+/* error codes as victor.vb names them */
 #define NO_ERROR 0
 #define BAD_RANGE -1
 #define BAD_DSK -3
@@ -60,7 +60,7 @@ typedef struct {
 } BITMAPINFOHEADER;
 #pragma pack(pop)
 
-/* the imgdes of victor.vb / Module3.vb with its address fields as IntPtr */
+/* the imgdes of both victor.vb modules with its address fields as IntPtr */
 typedef struct {
     unsigned char *ibuff;
     int32_t stx, sty, endx, endy;
